@@ -1,0 +1,52 @@
+Partial Class CaissonForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents GroupBoxK_1 As GroupBox
+    Friend WithEvents PictureBoxK_1 As PictureBox
+    Friend WithEvents GroupBoxS_1 As GroupBox
+    Friend WithEvents PictureBoxS_1 As PictureBox
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents GroupBoxH_1 As GroupBox
+    Friend WithEvents PictureBoxH_1 As PictureBox
+    Friend WithEvents TabPage4 As TabPage
+    Friend WithEvents GroupBoxF_1 As GroupBox
+    Friend WithEvents PictureBoxF_1 As PictureBox
+    Friend WithEvents TabPage5 As TabPage
+    Friend WithEvents GroupBoxN_1 As GroupBox
+    Friend WithEvents PictureBoxN_1 As PictureBox
+    Friend WithEvents LabelK_Name As Label
+    Friend WithEvents TextBoxK_Name As TextBox
+    Friend WithEvents GroupBoxK_2 As GroupBox
+    Friend WithEvents LabelK_Z As Label
+    Friend WithEvents LabelK_Y As Label
+    Friend WithEvents As_TextBoxK_Z As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Y As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_X As As_CustomControl.As_TextBox
+    Friend WithEvents LabelK_X As Label
+    Friend WithEvents LabelK_Hn As Label
+    Friend WithEvents LabelK_Bp As Label
+    Friend WithEvents LabelK_H As Label
+    Friend WithEvents LabelK_Kl As Label
+    Friend WithEvents LabelK_Slr As Label
+    Friend WithEvents LabelK_L As Label
+    Friend WithEvents LabelK_Kb As Label
+    Friend WithEvents LabelK_Sf As Label
+    Friend WithEvents LabelK_B As Label
+    Friend WithEvents As_TextBoxK_Hn As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Bp As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_H As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Kl As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Slr As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_L As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Kb As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_Sf As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxK_B As As_CustomControl.As_TextBox
+    Friend WithEvents GroupBoxS_2 As GroupBox
+    Friend WithEvents LabelS_nL As Label
+    Friend WithEvents As_TextBoxS_nL As As_CustomControl.As_TextBox
+    Friend WithEvents As_TextBoxS_nB As As_CustomControl.As_TextBox
+    Friend WithEvents LabelS_nB As Label
+End Class
