@@ -218,7 +218,7 @@ Public Class AsPltParts
             PntIdx = -1
             Dim mindis As Double = 99999.9
             For i As Integer = 0 To 2
-                Dim dis As Double = OpenTK.Vector3d.Distance(Item(inearest).face_p(iPly * 3 + i), PickedItem(ipicked).CrossPoint)
+                Dim dis As Double = (Item(inearest).face_p(iPly * 3 + i) - PickedItem(ipicked).CrossPoint).Length
                 If dis < gosa Then
                     If dis < mindis Then
                         ItemIdx = inearest

@@ -71,20 +71,20 @@ Partial Public Class CaissonForm
             .AEC_ReadOnly_Skip_Flg = True
             For i As Integer = 0 To .RowCount - 1
                 For j As Integer = 0 To .ColumnCount - 1
-                    .set_AEC_Cell_ReadOnly(j, i, False)
+                    .AEC_Cell_ReadOnly(j, i) = False
                     ' Rows after index AEC_RowCount are locked, while the row at index
                     ' AEC_RowCount itself stays editable.
                     If i > .AEC_RowCount Then
                         .Item(j, i).ReadOnly = True
                     End If
                     If j = .ColumnCount - 1 Then
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly = True
                     ElseIf j = .ColumnCount - 2 Then
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly = True
                     ElseIf j = .ColumnCount - 3 Then
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly = True
                         .Item(j, i).Style.BackColor = Color.FromArgb(255, 255, 255)
                         .Item(j, i).Style.ForeColor = Color.FromArgb(255, 255, 255)

@@ -14,7 +14,7 @@ Module CalTool3D
         Dim TekTi As Double
         Dim iRtc As Integer
 
-        TekLen = OpenTK.Vector3d.Distance(pa, pb)
+        TekLen = (pa - pb).Length
         If (Math.Abs(TekLen) < 0.0000000001) Then
             iRtc = -1
         Else

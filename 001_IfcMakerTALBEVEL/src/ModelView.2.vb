@@ -164,7 +164,7 @@ Partial Public Class ModelView
         ' With depth testing also on, a translucent part drawn before the parts behind it hides
         ' them, so draw order matters.
         GL.Enable(EnableCap.Blend)
-        GL.BlendFunc(BlendingFactor.SrcAlpha, BlendingFactor.OneMinusSrcAlpha)
+        GL.BlendFunc(BlendingFactorSrc.SrcAlpha, BlendingFactorDest.OneMinusSrcAlpha)
 
     End Sub
 

@@ -201,7 +201,7 @@ Partial Public Class ModelView
                 "Z=" & Format(SelectP1.Z, "0.000")
 
             Dim d As Double
-            d = OpenTK.Vector3d.Distance(SelectP1, PltParts.Item(SelPntIdxParts).face_p(SelPntIdx))
+            d = (SelectP1 - PltParts.Item(SelPntIdxParts).face_p(SelPntIdx)).Length
             m = "L=" & Format(d, "0.000000")
             ' The length label sits at the midpoint. For example, (0,0,0) and (2,4,0) give
             ' (1,2,0).

@@ -91,7 +91,7 @@ Partial Public Class ModelView
         ' Needs ViewOrderList built by SetViewOrder for the same layers.
         For i As Integer = 0 To PltParts.Layer.Count - 1
 
-            ViewOrderList(i).DT = Vector3d.Distance(cameraPos, ViewOrderList(i).Gp)
+            ViewOrderList(i).DT = (cameraPos - ViewOrderList(i).Gp).Length
 
         Next
 

@@ -274,22 +274,22 @@ Public Class SLBlockForm
             'セルの読み取り専用設定
             For i As Integer=0 To .RowCount - 1
                 For j As Integer=0 To .ColumnCount - 1
-                    .set_AEC_Cell_ReadOnly(j, i, False)
+                    .AEC_Cell_ReadOnly(j, i) = False
                     ' Rows with an index greater than AEC_RowCount are locked. Example: with 3
                     ' layers, rows 0 to 3 stay editable and row 4 is locked.
                     If i > .AEC_RowCount Then
                         .Item(j, i).ReadOnly=True
                     End If
                     If j=.ColumnCount - 1 Then
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly=True
                     ElseIf j=.ColumnCount - 2 Then
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly=True
                     ElseIf j=.ColumnCount - 3 Then
                         ' The swatch text is painted white on white so only the colour shows. For
                         ' rows that hold layers, the layer colour is applied further down.
-                        .set_AEC_Cell_ReadOnly(j, i, True)
+                        .AEC_Cell_ReadOnly(j, i) = True
                         .Item(j, i).ReadOnly=True
                         .Item(j, i).Style.BackColor=Color.FromArgb(255, 255, 255)
                         .Item(j, i).Style.ForeColor=Color.FromArgb(255, 255, 255)

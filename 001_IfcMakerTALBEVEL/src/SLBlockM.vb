@@ -47,12 +47,12 @@ Public Class SLBlockM
         ix(7) = ix(6) : iy(7) = iy(6) - Hn
         ix(8) = ix(7) : iy(8) = iy(0)
         Cal_vrt(ix(2), iy(2), ix(1), iy(1), Sf, ix1, iy1)
-        Cal_hrz(ix(3), iy(3), ix1, iy1, 1.0, ix2, iy2)
+        CalTool.Cal_hrz(ix(3), iy(3), ix1, iy1, 1.0, ix2, iy2)
         ' Point 9 is taken against level iy(6), passed as the span from X −100 to 100.
         Cal_ktn(-100.0, iy(6), 100.0, iy(6), ix(3), iy(3), ix2, iy2, ix1, iy1)
         ix(9) = ix1 : iy(9) = iy1
         Cal_vrt(ix(3), iy(3), ix(9), iy(9), Hn, ix1, iy1)
-        Cal_hrz(ix(4), iy(4), ix1, iy1, 1.0, ix2, iy2)
+        CalTool.Cal_hrz(ix(4), iy(4), ix1, iy1, 1.0, ix2, iy2)
         Cal_ktn(-100.0, iy(7), 100.0, iy(7), ix(4), iy(4), ix2, iy2, ix1, iy1)
         ix(10) = ix1 : iy(10) = iy1
         Cal_ktn(ix(3), iy(3), ix(9), iy(9), ix(7), iy(7), ix(10), iy(10), ix1, iy1)
@@ -119,7 +119,7 @@ Public Class SLBlockM
         If Bp > 0.0001 Then
             Dim Sld1 = New CSwept34
             Sld1.nPnt = 4
-            Sld1.Pnt(0).X = PlaceP.X() : Sld1.Pnt(0).Y = PlaceP.Y() : Sld1.Pnt(0).Z = PlaceP.Z()
+            Sld1.Pnt(0).X = PlaceP.X : Sld1.Pnt(0).Y = PlaceP.Y : Sld1.Pnt(0).Z = PlaceP.Z
             ' Rectangle B by L at base level, swept by Bp.
             Sld1.Pnt(1).X = Sld1.Pnt(0).X + B : Sld1.Pnt(1).Y = Sld1.Pnt(0).Y : Sld1.Pnt(1).Z = Sld1.Pnt(0).Z
             Sld1.Pnt(2).X = Sld1.Pnt(1).X : Sld1.Pnt(2).Y = Sld1.Pnt(1).Y + L : Sld1.Pnt(2).Z = Sld1.Pnt(0).Z

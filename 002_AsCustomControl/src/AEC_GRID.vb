@@ -1,4 +1,4 @@
-Public Class GARDENIA_GRID
+Public Class AEC_GRID
     Inherits System.Windows.Forms.DataGridView
 
     Public Err_Flg As Boolean = False
@@ -91,7 +91,7 @@ Public Class GARDENIA_GRID
     Private Cell_ReadOnly_Flg As Boolean = False
     Private ReadOnly_Skip_Flg As Boolean = False
 
-    Public Property [Gardenia_Img_Click_Flg] As Boolean
+    Public Property [Aec_Img_Click_Flg] As Boolean
         Set(value As Boolean)
             Img_Click_Flg = value
         End Set
@@ -99,7 +99,7 @@ Public Class GARDENIA_GRID
             Return Img_Click_Flg
         End Get
     End Property
-    Public Property [GARDENIA_HelpMsgFlag]() As Boolean
+    Public Property [AEC_HelpMsgFlag]() As Boolean
         Set(value As Boolean)
             HelpFlg = value
         End Set
@@ -113,7 +113,7 @@ Public Class GARDENIA_GRID
     ''' row text across all columns. The later call wins where they overlap. For example, setting
     ''' column 2 and then row 1 leaves row 1, column 2 with the row text.
     ''' </summary>
-    Public Property [GARDENIA_HelpMsgTxt](Index As Integer, Optional ByVal gsw As Integer = 0) As String
+    Public Property [AEC_HelpMsgTxt](Index As Integer, Optional ByVal gsw As Integer = 0) As String
         Set(value As String)
             '  ヘルプメッセージのデータ格納
             If gsw = 0 Then
@@ -138,7 +138,7 @@ Public Class GARDENIA_GRID
             End If
         End Get
     End Property
-    Public Property [GARDENIA_HelpMsgCtl]() As Object
+    Public Property [AEC_HelpMsgCtl]() As Object
         Set(value As Object)
             HelpLabel = value
         End Set
@@ -146,7 +146,7 @@ Public Class GARDENIA_GRID
             Return HelpLabel
         End Get
     End Property
-    Public Property [GARDENIA_CellColorCheckOn]() As Color
+    Public Property [AEC_CellColorCheckOn]() As Color
         Set(value As Color)
             ChkBkOn_BkColor = value
         End Set
@@ -154,7 +154,7 @@ Public Class GARDENIA_GRID
             Return ChkBkOn_BkColor
         End Get
     End Property
-    Public Property [GARDENIA_CellBackColorNotEdit]() As Color
+    Public Property [AEC_CellBackColorNotEdit]() As Color
         Set(value As Color)
             NotEdit_BkColor = value
         End Set
@@ -162,7 +162,7 @@ Public Class GARDENIA_GRID
             Return NotEdit_BkColor
         End Get
     End Property
-    Public Property [GARDENIA_CellForeColorNotEdit]() As Color
+    Public Property [AEC_CellForeColorNotEdit]() As Color
         Set(value As Color)
             NotEdit_FrColor = value
         End Set
@@ -171,7 +171,7 @@ Public Class GARDENIA_GRID
         End Get
     End Property
 
-    Public Property [GARDENIA_RowCount]() As Integer
+    Public Property [AEC_RowCount]() As Integer
         Set(value As Integer)
             mbInpRowCount = value
         End Set
@@ -179,7 +179,7 @@ Public Class GARDENIA_GRID
             Return mbInpRowCount
         End Get
     End Property
-    Public Property [GARDENIA_LineNoFlag]() As Boolean
+    Public Property [AEC_LineNoFlag]() As Boolean
         Set(value As Boolean)
             LineFlg = value
         End Set
@@ -187,7 +187,7 @@ Public Class GARDENIA_GRID
             Return LineFlg
         End Get
     End Property
-    Public Property [GARDENIA_LineMenuFlag]() As Boolean
+    Public Property [AEC_LineMenuFlag]() As Boolean
         Set(value As Boolean)
             MenuFlg = value
             ' The context menu is attached only while this flag is on. The same flag gates the
@@ -202,7 +202,7 @@ Public Class GARDENIA_GRID
             Return MenuFlg
         End Get
     End Property
-    Public Property [GARDENIA_GridName]() As String
+    Public Property [AEC_GridName]() As String
         Set(value As String)
             GridName = value
         End Set
@@ -210,7 +210,7 @@ Public Class GARDENIA_GRID
             Return GridName
         End Get
     End Property
-    Public Property GARDENIA_KeyCmdDelFlg() As Boolean
+    Public Property AEC_KeyCmdDelFlg() As Boolean
         Set(value As Boolean)
             KeyCmdDelFlg = value
         End Set
@@ -220,7 +220,7 @@ Public Class GARDENIA_GRID
         End Get
     End Property
 
-    Public Property [GARDENIA_EnterFlg]() As Boolean
+    Public Property [AEC_EnterFlg]() As Boolean
         Set(value As Boolean)
             EnterFlg = value
         End Set
@@ -229,7 +229,7 @@ Public Class GARDENIA_GRID
         End Get
     End Property
     '' ＡＥ３０－３の追加機能
-    Public Property [GARDENIA_Gyo_CFlg]() As Boolean
+    Public Property [AEC_Gyo_CFlg]() As Boolean
         Set(value As Boolean)
             Gyo_CFlg = value
         End Set
@@ -237,7 +237,7 @@ Public Class GARDENIA_GRID
             Return Gyo_CFlg
         End Get
     End Property
-    Public Property [GARDENIA_Gyo_Nmax]() As Integer
+    Public Property [AEC_Gyo_Nmax]() As Integer
         Set(value As Integer)
             Gyo_Nmax = value
         End Set
@@ -248,7 +248,7 @@ Public Class GARDENIA_GRID
 
     '【Ａ０２】ここから
     ' SelectCellColor_Flg
-    Public Property [GARDENIA_SelectCellColor_Flg]() As Boolean
+    Public Property [AEC_SelectCellColor_Flg]() As Boolean
         Set(value As Boolean)
             SelectCellColor_Flg = value
         End Set
@@ -257,7 +257,7 @@ Public Class GARDENIA_GRID
         End Get
     End Property
     '【Ａ０２】ここまで
-    Public Property [GARDENIA_Cell_EditFlg]() As Boolean
+    Public Property [AEC_Cell_EditFlg]() As Boolean
         Set(value As Boolean)
             Cell_EditFlg = value
         End Set
@@ -265,7 +265,7 @@ Public Class GARDENIA_GRID
             Return Cell_EditFlg
         End Get
     End Property
-    Public Property [GARDENIA_Cell_Col_Flg]() As Boolean
+    Public Property [AEC_Cell_Col_Flg]() As Boolean
         Set(value As Boolean)
             Cell_Col_Flg = value
         End Set
@@ -273,7 +273,7 @@ Public Class GARDENIA_GRID
             Return Cell_Col_Flg
         End Get
     End Property
-    Public Property [GARDENIA_CellPst_ReadOnlyFlg]() As Boolean
+    Public Property [AEC_CellPst_ReadOnlyFlg]() As Boolean
         Set(value As Boolean)
             CellPst_ReadOnlyFlg = value
         End Set
@@ -282,7 +282,7 @@ Public Class GARDENIA_GRID
         End Get
     End Property
 
-    Public Property [GARDENIA_LeaveEv_Flg]() As Integer
+    Public Property [AEC_LeaveEv_Flg]() As Integer
         Set(value As Integer)
             LeaveEv_Flg = value
         End Set
@@ -293,7 +293,7 @@ Public Class GARDENIA_GRID
     ''' <summary>
     ''' Takes and returns whole numbers, even though the stored limit is a Double.
     ''' </summary>
-    Public Property [GARDENIA_Cell_MAX_Value]() As Integer
+    Public Property [AEC_Cell_MAX_Value]() As Integer
         Set(value As Integer)
             Cell_MAX_Value = value
         End Set
@@ -301,7 +301,7 @@ Public Class GARDENIA_GRID
             Return Cell_MAX_Value
         End Get
     End Property
-    Public Property [GARDENIA_Cell_MIN_Value]() As Integer
+    Public Property [AEC_Cell_MIN_Value]() As Integer
         Set(value As Integer)
             Cell_MIN_Value = value
         End Set
@@ -309,7 +309,7 @@ Public Class GARDENIA_GRID
             Return Cell_MIN_Value
         End Get
     End Property
-    Public Property [GARDENIA_Img_Enb_Change]() As Integer
+    Public Property [AEC_Img_Enb_Change]() As Integer
         Set(value As Integer)
             Img_Enb_Change = value
         End Set
@@ -317,7 +317,7 @@ Public Class GARDENIA_GRID
             Return Img_Enb_Change
         End Get
     End Property
-    Public Property [GARDENIA_Txt_Enb_Change]() As Integer
+    Public Property [AEC_Txt_Enb_Change]() As Integer
         Set(value As Integer)
             Txt_Enb_Change = value
         End Set
@@ -325,7 +325,7 @@ Public Class GARDENIA_GRID
             Return Txt_Enb_Change
         End Get
     End Property
-    Public Property [GARDENIA_ReadOnly_Flg]() As Boolean
+    Public Property [AEC_ReadOnly_Flg]() As Boolean
         Set(value As Boolean)
             '　Cell.ReadOnlyプロパティが設定できない仕様
             '　めんどくさいが、　自前設定＝自前制御を行う
@@ -338,7 +338,7 @@ Public Class GARDENIA_GRID
     ''' <summary>
     ''' i is the column and j the row, matching the (column, row) shape of Cell_ReadOnly.
     ''' </summary>
-    Public Property [GARDENIA_Cell_ReadOnly](i As Integer, j As Integer) As Boolean
+    Public Property [AEC_Cell_ReadOnly](i As Integer, j As Integer) As Boolean
         Set(value As Boolean)
             Cell_ReadOnly(i, j) = value
         End Set
@@ -346,7 +346,7 @@ Public Class GARDENIA_GRID
             Return Cell_ReadOnly(i, j)
         End Get
     End Property
-    Public Property [GARDENIA_ReadOnly_Skip_Flg]() As Boolean
+    Public Property [AEC_ReadOnly_Skip_Flg]() As Boolean
         '【Ａ０５】
         Set(value As Boolean)
             ReadOnly_Skip_Flg = value
@@ -650,7 +650,7 @@ Public Class GARDENIA_GRID
     ''' <summary>
     ''' Shows the picture for the stored on state. Cells outside image columns are left alone.
     ''' </summary>
-    Public Sub GARDENIA_Set_Image(ByVal nRow As Integer, ByVal nCol As Integer)
+    Public Sub AEC_Set_Image(ByVal nRow As Integer, ByVal nCol As Integer)
         If TypeOf (Columns(nCol)) Is DataGridViewImageColumn Then
             If ImgValue(nRow, nCol) Then
                 Rows(nRow).Cells(nCol).Value = Img_Val_True(nCol)
@@ -728,7 +728,7 @@ Public Class GARDENIA_GRID
                                 If READ_ONLY_CHK = 0 Then
                                     Rows(iRow).Cells(iCol).ReadOnly = True
                                 Else
-                                    '【Ａ０５】 GARDENIA_READONLYフラグを追加しDesignerで設定（Cell_ReadOnly）
+                                    '【Ａ０５】 AEC_READONLYフラグを追加しDesignerで設定（Cell_ReadOnly）
                                     Rows(iRow).Cells(iCol).ReadOnly = Cell_ReadOnly(iCol, iRow)
                                 End If
                             End If
@@ -769,7 +769,7 @@ Public Class GARDENIA_GRID
 
         Return MyBase.ProcessRightKey(keyData)
     End Function
-    Private Sub GARDENIA_GRID_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellEndEdit
+    Private Sub AEC_GRID_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellEndEdit
         If TypeOf (Columns(e.ColumnIndex)) Is DataGridViewTextBoxColumn Or
             TypeOf (Columns(e.ColumnIndex)) Is DataGridViewComboBoxColumn Then
             ' Numerc TextBox Edittieru Keta Format
@@ -789,11 +789,11 @@ Public Class GARDENIA_GRID
         Set_CellEditData(e.RowIndex)
     End Sub
 
-    Private Sub GARDENIA_GRID_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellEnter
+    Private Sub AEC_GRID_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellEnter
         If CurrentCell.ColumnIndex >= 0 And CurrentCell.RowIndex >= 0 Then
             If HelpFlg Then
                 ' HelpLabel is reached through a late-bound Text, so a control with a Text
-                ' property must be assigned before GARDENIA_HelpMsgFlag is turned on.
+                ' property must be assigned before AEC_HelpMsgFlag is turned on.
                 HelpLabel.Text = HelpMsgTxt(CurrentCell.RowIndex, CurrentCell.ColumnIndex)
             End If
         End If
@@ -832,7 +832,7 @@ Public Class GARDENIA_GRID
 EXIT_CmbFocus:
     End Sub
 
-    Private Sub GARDENIA_GRID_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellValueChanged
+    Private Sub AEC_GRID_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellValueChanged
         If e.ColumnIndex >= 0 And e.RowIndex >= 0 Then
             If TypeOf (Columns(e.ColumnIndex)) Is DataGridViewTextBoxColumn Then
                 ' A limit of 0 means no limit, so 0 itself cannot be a bound. A clamped value is
@@ -853,7 +853,7 @@ EXIT_CmbFocus:
         End If
     End Sub
 
-    Private Sub GARDENIA_GRID_CurrentCellChanged(sender As Object, e As System.EventArgs) Handles Me.CurrentCellChanged
+    Private Sub AEC_GRID_CurrentCellChanged(sender As Object, e As System.EventArgs) Handles Me.CurrentCellChanged
         If Me.CurrentCell Is Nothing Then Exit Sub
         If CurrentCell.ColumnIndex >= 0 And CurrentCell.RowIndex >= 0 Then
             If HelpFlg Then
@@ -904,7 +904,7 @@ EXIT_CmbFocus:
     ''' The shortcuts act only while the context menu is enabled. Delete removes the selected rows
     ''' and shifts the rows below up, rather than clearing cells.
     ''' </summary>
-    Private Sub GARDENIA_GRID_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub AEC_GRID_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         If MenuFlg Then
             '　GridView用ショートカットキーの追加
 
@@ -919,12 +919,12 @@ EXIT_CmbFocus:
         End If
 
     End Sub
-    Private Sub GARDENIA_GRID_Leave(sender As Object, e As EventArgs) Handles Me.Leave
-        ' A nonzero GARDENIA_LeaveEv_Flg keeps the selection when focus leaves the grid.
+    Private Sub AEC_GRID_Leave(sender As Object, e As EventArgs) Handles Me.Leave
+        ' A nonzero AEC_LeaveEv_Flg keeps the selection when focus leaves the grid.
         If LeaveEv_Flg = 0 Then ClearSelection()
     End Sub
 
-    Private Sub GARDENIA_GRID_ColumnAdded(sender As Object, e As DataGridViewColumnEventArgs) Handles Me.ColumnAdded
+    Private Sub AEC_GRID_ColumnAdded(sender As Object, e As DataGridViewColumnEventArgs) Handles Me.ColumnAdded
         ' Every added or inserted column ends up here, so the number formats, lock rules, image
         ' arrays and column help texts are all reset. Configure them only after the last column
         ' change.
@@ -942,7 +942,7 @@ EXIT_CmbFocus:
     ''' texts, image states and Cell_ReadOnly flags set earlier are lost, so set them after the rows
     ''' exist.
     ''' </summary>
-    Private Sub GARDENIA_GRID_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles Me.RowsAdded
+    Private Sub AEC_GRID_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles Me.RowsAdded
         Dim i As Integer, j As Integer
         Cmb_Clk_Flg = False
         'レダイム　キャプション関連
@@ -962,7 +962,7 @@ EXIT_CmbFocus:
         Next
 
     End Sub
-    Private Sub GARDENIA_GRID_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
+    Private Sub AEC_GRID_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Set_ContextMenuStrip_List()
         End If
@@ -998,7 +998,7 @@ EXIT_CmbFocus:
             Rows(nRow).HeaderCell.Value = CStr(cnt1)
         Next
         ' mbInpRowCount bounds paste, insert, delete and the menu. It is refreshed only here, so
-        ' with LineFlg off it keeps the value set through GARDENIA_RowCount.
+        ' with LineFlg off it keeps the value set through AEC_RowCount.
         mbInpRowCount = cnt1
         For nRow = cnt1 To RowCount - 1
             Rows(nRow).HeaderCell.Value = " "
@@ -1137,7 +1137,7 @@ EXIT_CmbFocus:
     End Sub
 
     ''' <summary>
-    ''' Recolors one column by each cell's ReadOnly state. Does nothing while GARDENIA_Cell_Col_Flg
+    ''' Recolors one column by each cell's ReadOnly state. Does nothing while AEC_Cell_Col_Flg
     ''' is off.
     ''' </summary>
     Private Sub Set_CellEditColor(iCol As Integer)
@@ -1313,7 +1313,7 @@ EXIT_CmbFocus:
             Next
             Set_CellEditData_ChkBox(vRow)
             Set_CellEditData_Image(vRow)
-            ' Runs last so that, with GARDENIA_ReadOnly_Flg on, the per-cell Cell_ReadOnly flags
+            ' Runs last so that, with AEC_ReadOnly_Flg on, the per-cell Cell_ReadOnly flags
             ' override the ReadOnly values the rules set. Colors are not changed by this step.
             Set_CellReadOnly(vRow)
         End If
@@ -1772,7 +1772,7 @@ EXIT_CmbFocus:
                             If Me.Columns(iCol1).Visible Then Exit For
                             iloop = iloop + 1
                         Next
-                        ' With GARDENIA_CellPst_ReadOnlyFlg on, read-only cells keep their values;
+                        ' With AEC_CellPst_ReadOnlyFlg on, read-only cells keep their values;
                         ' otherwise the paste writes into them as well.
                         If CellPst_ReadOnlyFlg = False Then
 
@@ -2040,7 +2040,7 @@ EXIT_CmbFocus:
         Default_BkColor = BackColor
     End Sub
     ''' <summary>
-    ''' Does nothing unless GARDENIA_ReadOnly_Flg is on.
+    ''' Does nothing unless AEC_ReadOnly_Flg is on.
     ''' </summary>
     Public Sub Set_CellReadOnly(vRow As Integer)
         If Not Cell_ReadOnly_Flg Then Exit Sub
@@ -2053,7 +2053,7 @@ EXIT_CmbFocus:
     ''' For combo columns, text that exactly matches an item is written to the current cell. This is
     ''' skipped when the row above is empty, as in CellEnter.
     ''' </summary>
-    Private Sub GARDENIA_GRID_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles Me.CellValidating
+    Private Sub AEC_GRID_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles Me.CellValidating
         Dim cb As DataGridViewComboBoxColumn
         Dim s As String
         Dim contains As Boolean = False
@@ -2093,7 +2093,7 @@ EXIT_CmbValClk:
     ''' click can only turn the state on. Read-only cells do not change, but the row's locks and cap
     ''' are recomputed either way.
     ''' </summary>
-    Private Sub GARDENIA_GRID_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellClick
+    Private Sub AEC_GRID_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles Me.CellClick
         If CurrentCell IsNot Nothing Then
             Dim iCol As Integer, iRow As Integer
             iCol = CurrentCell.ColumnIndex

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class GARDENIA_GRID
+Partial Class AEC_GRID
     Inherits System.Windows.Forms.DataGridView
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
@@ -77,7 +77,7 @@ Partial Class GARDENIA_GRID
         Me.Grid_Data_CIs.Size = New System.Drawing.Size(161, 22)
         Me.Grid_Data_CIs.Text = "コピーした行の挿入"
         '
-        'GARDENIA_GRID
+        'AEC_GRID
         '
         Me.RowTemplate.Height = 21
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
