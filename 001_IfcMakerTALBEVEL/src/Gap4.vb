@@ -1,5 +1,5 @@
-' TEMPORARY compile skeleton for issues 4 and 8: replace with the real code and delete this file.
-Public Module FileIO
+' TEMPORARY compile skeleton for issue 4: replace with the real code and delete this file.
+Partial Public Module FileIO
     Public Sub writeXML(path As String, r As Root)
     End Sub
     Public Function readXML(path As String, ByRef r As Root) As Boolean
@@ -14,7 +14,5 @@ Public Module FileIO
     Public Sub writeColorXML(c As Color_Root)
     End Sub
     Public Sub writeVolume(p As AsPltParts, path As String)
-    End Sub
-    Public Sub Write3DModelCSV(p As AsPltParts)
     End Sub
 End Module
