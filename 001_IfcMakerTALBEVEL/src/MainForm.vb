@@ -65,6 +65,9 @@ Partial Public Class MainForm
 
         ModelView.GetMenuViewSetting()
 
+        ' The tick shows the setting read at start, not only after the first click.
+        HpUpdateChkMenuItem.Checked = g_VerCheckFlag
+
         ' The freshly created TALBEVELData is written out at every start.
         writeXML(appPath & "\IFCMAKER.ORG", TALBEVELData)
     End Sub

@@ -2,7 +2,7 @@ Public Class MessageBoxYNC
     Public message1, message2 As String
     Public result As Integer
     Public mode As Integer   'yesnocancel=0 yescancel=1 yesno=2
-    Public icon1 As Integer 'icon none=0 info=1 warning=2 error=3
+    Public icon1 As Integer 'icon none=0 info=1 warning=2 error=3 question=4
     Public spaceX As Integer = 35
     Public spaceYU As Integer = 25
     Public spaceYB As Integer = 55
@@ -107,8 +107,10 @@ Public Class MessageBoxYNC
                 g1.DrawIcon(System.Drawing.SystemIcons.Information, 0, 0)
             ElseIf icon1 = 2 Then
                 g1.DrawIcon(System.Drawing.SystemIcons.Warning, 0, 0)
+            ElseIf icon1 = 4 Then
+                g1.DrawIcon(System.Drawing.SystemIcons.Question, 0, 0)
             Else
-                ' Any icon value other than 1 or 2 draws the error icon.
+                ' Any icon value other than 1, 2 or 4 draws the error icon.
                 g1.DrawIcon(System.Drawing.SystemIcons.Error, 0, 0)
             End If
 
@@ -118,6 +120,14 @@ Public Class MessageBoxYNC
             Me.PictureBox1.Image = bmp1
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Three buttons (はい, いいえ, キャンセル) with the icon ic; the button df has the focus.
+    ''' </summary>
+    Public Sub New(ByVal s1 As String, ByVal s2 As String, ByVal ic As MessageBoxImageYNC, ByVal df As MessageBoxDefaultYNC)
+        Me.New(s1, s2, 0, CInt(ic))
+        If df = MessageBoxDefaultYNC.YES Then Me.ActiveControl = Me.Button1
     End Sub
 
     Private Sub MessageBoxYNC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -142,3 +152,23 @@ Public Class MessageBoxYNC
         Me.Close()
     End Sub
 End Class
+
+''' <summary>
+''' Icon for MessageBoxYNC, counted as its Integer icon (question=4).
+''' </summary>
+Public Enum MessageBoxImageYNC
+    Question = 4
+End Enum
+
+Public Enum MessageBoxDefaultYNC
+    YES = 0
+End Enum
+
+''' <summary>
+''' The value MessageBoxYNC's buttons set in result.
+''' </summary>
+Public Enum ufcYNC
+    YES = 0
+    NO = 1
+    CANCEL = 2
+End Enum

@@ -104,8 +104,8 @@ Module basYMSChk
                         ' A corrupt file is removed before the dialog, and the dialog result
                         ' rewrites it.
                         If wStr = "E" Then Expiry_Kill()
-                        Expiry.ShowDialog(wOwner, LMDate, wR, "0")
-                        Select Case Expiry.ChkView.CheckState
+                        ExpiryForm.ShowDialog(wOwner, LMDate, wR, "0")
+                        Select Case ExpiryForm.ChkView.CheckState
                             Case CheckState.Checked
                                 wStr = "1"
                             Case Else
