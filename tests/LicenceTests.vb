@@ -1,0 +1,134 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Licence start, registration and NetKey.DAT with the refusing AECLicense2 stand-in. Modal
+''' boxes the code opens are answered by a timer, so no test waits on a box.
+''' </summary>
+Public Class LicenceTests
+    Implements IDisposable
+
+    Private ReadOnly oldDir As String = Environment.CurrentDirectory
+    Private ReadOnly tmpDir As String = Path.Combine(Path.GetTempPath(), "licence" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(tmpDir)
+        ' MainForm_Load points the current folder at the program folder before StartActivation.
+        Environment.CurrentDirectory = tmpDir
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.CurrentDirectory = oldDir
+        Directory.Delete(tmpDir, True)
+    End Sub
+
+    ''' <summary>
+    ''' Runs job while a timer hands each HpUserSetForm to answer and closes every other modal box
+    ''' (kept as "title:text").
+    ''' </summary>
+    Private Shared Function AnswerBoxes(job As Action, Optional answer As Action(Of HpUserSetForm) = Nothing) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim done As New HashSet(Of Form)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If Not f.Visible OrElse Not done.Add(f) Then Continue For
+                    If TypeOf f Is HpUserSetForm AndAlso answer IsNot Nothing Then
+                        answer(CType(f, HpUserSetForm))
+                    ElseIf f.Modal Then
+                        shown.Add(f.Text & ":" & If(TypeOf f Is MessageBoxEX, CType(f, MessageBoxEX).message2, ""))
+                        f.Close()
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+        Return shown
+    End Function
+
+    Private Shared Sub AssertEvaluationMode(shown As List(Of String))
+        Assert.Equal(-1, SP_MODE)
+        Assert.Equal(-1, NetMode)
+        Assert.Contains(shown, Function(s) s.StartsWith("評価版:本システムは、評価版モードで動作します。"))
+        Dim m As MainForm = IfcMakerTALBEVEL.My.MyProject.Forms.MainForm
+        Assert.False(m.FSaveMenuItem.Enabled)
+        Assert.False(m.FSaveASMenuItem.Enabled)
+        Assert.False(m.FRecentMenuItem1.Enabled)
+        Assert.False(m.FRecentMenuItem5.Enabled)
+        Assert.False(m.ModelOutputMenuItem.Enabled)
+        Assert.False(m.Button1.Enabled)
+    End Sub
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub StartEndsInEvaluationMode(withKey As Boolean)
+        ' Mode 2 in AECPRO.KEY takes the web login.
+        If withKey Then File.WriteAllText("AECPRO.KEY", "0123456789AB" & vbCrLf & "2" & vbCrLf)
+        Dim m As MainForm = IfcMakerTALBEVEL.My.MyProject.Forms.MainForm
+        Dim start As MethodInfo = GetType(MainForm).GetMethod("StartActivation", BindingFlags.NonPublic Or BindingFlags.Instance)
+
+        Dim shown = AnswerBoxes(Sub() start.Invoke(m, Nothing))
+
+        AssertEvaluationMode(shown)
+    End Sub
+
+    <Fact>
+    Public Sub VersionFormShowsVersionAndRegistrationStaysEvaluation()
+        AllGlobalValue.SystemVer = "9.8.7"
+        g_WebLicense = New AECLicense2.Class1
+        NetMode = -1
+        Dim keyFile As String = IfcMakerTALBEVEL.My.MyProject.Application.Info.DirectoryPath & "\AECPRO.KEY"
+        Dim v As New HpVersionForm
+        v.Show()
+        Try
+            Assert.Equal("9.8.7", v.LblVersion.Text)
+
+            Dim shown = AnswerBoxes(Sub() v.UserSet_Button.PerformClick(),
+                                    Sub(f)
+                                        f.RdoMode3.Checked = True
+                                        f.TxtSrial.Text = "PPPPS0000D00"
+                                        f.TxtName.Text = "name"
+                                        f.TxtID.Text = "id"
+                                        f.TxtPass.Text = "pass"
+                                        ' Clicked after this tick, so the box it opens gets ticks.
+                                        f.BeginInvoke(New MethodInvoker(AddressOf f.OK_Button.PerformClick))
+                                    End Sub)
+
+            AssertEvaluationMode(shown)
+            Assert.Equal("-1", File.ReadAllLines(keyFile)(1))
+        Finally
+            v.Dispose()
+            If File.Exists(keyFile) Then File.Delete(keyFile)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HandWrittenNetKeyPassesNoCheck()
+        g_WebLicense = New AECLicense2.Class1
+        SP_MODE = -1
+        Dim now As Long = DateDiff("s", "1970/1/1 0:0:0", Date.Now)
+        ' Program number, NIC text, limit, last check, ON, LMDate: all in order, but not encrypted.
+        File.WriteAllText("NetKey.DAT", ProgramNum & "＊＊" & (now + 86400) & "＊" & now & "＊ON＊2099/12/31" & vbCrLf,
+                          System.Text.Encoding.GetEncoding("shift_jis"))
+
+        Dim avoid As Boolean = False
+        Dim check, lcheck As Integer
+        Dim shown = AnswerBoxes(Sub()
+                                    check = NetKey_Check(avoid)
+                                    ' The NetMode 99 check refuses it and deletes it.
+                                    lcheck = NetKey_LCheck()
+                                End Sub)
+
+        Assert.Equal(-1, check)
+        Assert.False(avoid)
+        Assert.Equal(-1, lcheck)
+        Assert.False(File.Exists("NetKey.DAT"))
+        Assert.Empty(shown)
+    End Sub
+End Class
