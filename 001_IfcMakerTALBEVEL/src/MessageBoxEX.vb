@@ -35,9 +35,11 @@ Public Class MessageBoxEX
         Me.buttons = bt
 
         Me.Text = Me.message1
-        ' Long lines wrap at the label's maximum width.
-        Me.Label1.MaximumSize = New Size(Me.MaximumSize.Width - Me.spaceX * 2 - Me.PictureBox1.Width - 10, 0)
+        ' Long lines wrap: the label is sized to the text measured within the widest line the form
+        ' allows.
         Me.Label1.Text = Me.message2
+        Me.Label1.AutoSize = False
+        Me.Label1.Size = TextRenderer.MeasureText(Me.message2, Me.Label1.Font, New Size(Me.MaximumSize.Width - Me.spaceX * 2 - Me.PictureBox1.Width - 10, 0), TextFormatFlags.WordBreak)
 
         Dim labX As Integer = Me.spaceX
         Dim labG As Integer = Me.Label1.Height + Me.spaceYU
