@@ -231,4 +231,18 @@ Public Class AsPltParts
             PickPoint = idx
         End If
     End Function
+    ''' <summary>
+    ''' Mouse states of the 3D view. Values below DirectPick navigate; DirectPick and above pick.
+    ''' </summary>
+    Public Enum MsState
+        None = -1
+        RotatingEye = 0
+        PaningEye = 1
+        DirectPick = 10
+        PickVolume = 11
+        PickPntElevation = 12
+        PickMeasureLength = 13
+        PickPntMeasureLength = 14
+        PickLayer = 15
+    End Enum
 End Class

@@ -655,7 +655,7 @@ Partial Public Class ModelView
         Dim out0 As Vector4d
         OpenTK_MultiplyMatrix4x4ByVector4(out0, m2, in1)
 
-        If Math.Abs(out0.Z) < 0.00001 Then
+        If Math.Abs(out0.W) < 0.00001 Then
             Return 0
         End If
 
