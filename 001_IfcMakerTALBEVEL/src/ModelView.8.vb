@@ -7,6 +7,14 @@ Partial Public Class ModelView
 
 #Region "PolygonVbo"
     ''' <summary>
+    ''' The view is shown (and painted) before the first ViewInit, so the buffers are made here,
+    ''' empty, for the parts list New sets up.
+    ''' </summary>
+    Private Sub GlControl1_LoadVbo(sender As Object, e As EventArgs) Handles GlControl1.Load
+        SetVboData()
+    End Sub
+
+    ''' <summary>
     ''' Builds the polygon and outline buffers from the parts, grouped by layer in PltParts.Layer
     ''' order. Layer start and count are in vertices, as GL.DrawArrays takes them; the buffers are
     ''' re-specified on every call, so an earlier model leaves nothing behind.
