@@ -343,7 +343,6 @@ Partial Public Class ModelView
 
         GL.Disable(EnableCap.Lighting)
         GL.LineWidth(2.0F)
-        GL.Begin(BeginMode.Lines)
 
 
         Dim pnts As List(Of List(Of Vector3d))
