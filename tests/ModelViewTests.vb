@@ -208,6 +208,14 @@ Public Class ModelViewTests
         Assert.True((top - New Vector3d(0, 0, dist)).Length < 0.000001)
     End Sub
 
+    <Fact>
+    Public Sub RotationCentreMarkDrawsWithoutGLError()
+        Show(BuildModel())
+        Invoke("SetModelViewTransform")
+        ' Debian's OpenTK throws on a GL error (a Begin inside a Begin here).
+        Invoke("DrawRotationCenterPoint", CType(Field("RotationCenter"), Vector3d), 8.0)
+    End Sub
+
     ' Screen position (y down) of a world point with the view's own matrices.
     Private Function ScreenOf(p As Vector3d) As Double()
         Invoke("SetModelViewTransform")
