@@ -101,7 +101,7 @@ Module Program
         sb.Append("FILE_SCHEMA(('IFC2X3'));" & vbLf & "ENDSEC;" & vbLf & "DATA;" & vbLf)
 
         Dim org As String = E("IFCORGANIZATION($,'IfcConverter',$,$,$)")
-        Dim po As String = E("IFCPERSONANDORGANIZATION(" & E("IFCPERSON($,$,$,$,$,$,$,$)") & "," & org & ",$)")
+        Dim po As String = E("IFCPERSONANDORGANIZATION(" & E("IFCPERSON($,'',$,$,$,$,$,$)") & "," & org & ",$)")
         Dim app As String = E("IFCAPPLICATION(" & org & ",'1.0','IfcConverter','IfcConverter')")
         Dim oh As String = E("IFCOWNERHISTORY(" & po & "," & app & ",$,.ADDED.,$,$,$," & CLng((DateTime.UtcNow - New DateTime(1970, 1, 1)).TotalSeconds).ToString(ci) & ")")
         Dim units As String = E("IFCUNITASSIGNMENT((" & E("IFCSIUNIT(*,.LENGTHUNIT.,$,.METRE.)") & "," &
