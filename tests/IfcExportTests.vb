@@ -29,7 +29,7 @@ Public Class IfcExportTests
         c.CK.B = 10 : c.CK.Sf = 0.5 : c.CK.Sb = 0.5 : c.CK.L = 8 : c.CK.Sl = 0.5 : c.CK.Sr = 0.5
         c.CK.H = 6 : c.CK.Bp = 0.6 : c.CK.Hn = 0.3
         c.CS.nB = 1 : c.CS.nL = 1 : c.CS.Bs.Add(9) : c.CS.Ls.Add(7)
-        c.F.FTp = 3
+        c.F.FTp = 4
         Dim nz As New NakaUraZai
         nz.Name = "中詰" : nz.SlT.Add(5)
         c.N.NZ.Add(nz)
@@ -38,7 +38,7 @@ Public Class IfcExportTests
         lb.Name = "L, 1'"
         lb.PlaceX = 20 : lb.clR = 10 : lb.clG = 120 : lb.clB = 250 : lb.clA = 0.5
         lb.LBK.B = 5 : lb.LBK.Sf = 0.5 : lb.LBK.L = 4 : lb.LBK.H = 4 : lb.LBK.Bp = 0.5 : lb.LBK.Hn = 0.2
-        lb.LBK.FhBh = 1 : lb.LBK.FhTL = 0.5 : lb.LBK.FhT = 0.4
+        lb.LBK.FhBh = 1 : lb.LBK.FhTL = 0.5 : lb.LBK.FhT = 0.4 : lb.F.FTp = 2
         f.TALBEVELData.bi.Add(lb)
         f.DataToModel()
         f.ErrorLayer = New List(Of Boolean) From {False, False}
