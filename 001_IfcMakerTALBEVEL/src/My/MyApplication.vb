@@ -50,7 +50,7 @@ Namespace My
             CBool(GetSetting("IfcMaker_TALBEVEL", "Settings", "VerCheckFlag", "False"))
         Dim autoverup As Process
         autoverup = System.Diagnostics.Process.Start(
-            System.Windows.Forms.Application.StartupPath & "\AutoVerUp.exe ", g_VerCheckFlag)
+            System.Windows.Forms.Application.StartupPath & "\AutoVerUp.exe", g_VerCheckFlag)
 
         Dim autoverupRet As Integer
 
