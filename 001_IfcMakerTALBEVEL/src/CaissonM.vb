@@ -290,7 +290,7 @@ Partial Public Class CaissonM
 
                 'カスタムレイヤーを追加
                 For i = 0 To Naka.Count - 1
-                    Plt.Layer.Add(New CLayer(SaveLayNo(1 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
+                    Plt.Layer.Add(New CLayer(SaveLayNo(23 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
                 Next
             Else
 
@@ -299,14 +299,14 @@ Partial Public Class CaissonM
 
                     'カスタムレイヤーを追加
                     For i = 0 To Naka.Count - 1
-                        Plt.Layer.Add(New CLayer(SaveLayNo(1 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
+                        Plt.Layer.Add(New CLayer(SaveLayNo(23 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
                     Next
                 Else
                     Plt.Layer.Add(New CLayer(SaveLayNo(0), Me.Name + "中詰部", SaveBlkOffset, clR, clG, clB, clA))
 
                     'カスタムレイヤーを追加
                     For i = 0 To Naka.Count - 1
-                        Plt.Layer.Add(New CLayer(SaveLayNo(1 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
+                        Plt.Layer.Add(New CLayer(SaveLayNo(23 + i), Naka(i).Name, SaveBlkOffset, Naka(i).R, Naka(i).G, Naka(i).B, Naka(i).A))
                     Next
                 End If
             End If
