@@ -303,7 +303,7 @@ Partial Public Class CaissonM
     ''' <summary>
     ''' z1 から z2 の間で、各高さの断面が半平面 ln の共通部分（凸多角形）となる立体を作る。半平面の境界は z に
     ''' 比例して動くので、区間の中で頂点の並びが変わらないよう呼び出し側が区間を分けておく。断面が変わらなければ
-    ''' CSweptN の押出し、変わるなら上面の一頂点からの四面体（CPyramid3）に分ける。
+    ''' CSweptN の押出し、変わるなら CPrism34（頂点四つまで）か、押出しと各辺のくさびに分ける。
     ''' </summary>
     Private Sub Add_HanSolid(ByVal ln As List(Of Double()), ByVal z1 As Double, ByVal z2 As Double, ByVal Plt As AsPltParts, ByVal LayNo As Integer)
         If z2 - z1 < 0.000001 Then Exit Sub
@@ -372,33 +372,34 @@ Partial Public Class CaissonM
         Next
 
         If prism Then
-            Dim sw1 As New CSweptN
-            For Each q As OpenTK.Vector3d In pb
-                sw1.Pnt.Add(New OpenTK.Vector3d(q.X, q.Y, 0))
-            Next
-            sw1.nPnt = sw1.Pnt.Count
-            sw1.Location.X = 0
-            sw1.Location.Y = 0
-            sw1.Location.Z = z1
-            sw1.Length = z2 - z1
-            sw1.hk = Houkou.xy_z
-            sw1.LayerNo = LayNo
-            sw1.cR = -1
-            sw1.cG = -1
-            sw1.cB = -1
-            sw1.cA = -1
-            Plt.Item.Add(sw1)
+            Me.Add_Prism(pb, z1, z2, Plt, LayNo)
+        ElseIf pb.Count <= 4 Then
+            ' 頂点が四つまでなら上下の多角形を結ぶ一つの立体
+            Me.Add_Prism34(pt, pb, Plt, LayNo)
         Else
-            ' 上面の頂点 0 を頂点とし、下面と側面の三角形それぞれと四面体を作る（上面は頂点を含むので不要）
-            Dim n As Integer = pb.Count
-            Dim ap As OpenTK.Vector3d = pt(0)
-            For i As Integer = 1 To n - 2
-                Me.Add_Tetra(ap, pb(0), pb(i), pb(i + 1), Plt, LayNo)
-            Next
+            ' 断面は高さとともに一方へ広がる。小さい側の断面の押出しと、各辺の外側のくさび
+            ' （上下の頂点を結ぶ鉛直面で区切る）に分ける
+            Dim ps As List(Of OpenTK.Vector3d)
+            Dim pg As List(Of OpenTK.Vector3d)
+            Dim zg As Double
+            If Poly_Area(pb) < Poly_Area(pt) Then
+                ps = pb : pg = pt : zg = z2
+            Else
+                ps = pt : pg = pb : zg = z1
+            End If
+            Me.Add_Prism(ps, z1, z2, Plt, LayNo)
+            Dim n As Integer = ps.Count
             For i As Integer = 0 To n - 1
                 Dim i2 As Integer = (i + 1) Mod n
-                Me.Add_Tetra(ap, pb(i), pb(i2), pt(i2), Plt, LayNo)
-                Me.Add_Tetra(ap, pb(i), pt(i2), pt(i), Plt, LayNo)
+                Dim ca As New List(Of OpenTK.Vector3d)
+                Dim cb As New List(Of OpenTK.Vector3d)
+                ca.Add(ps(i))
+                ca.Add(New OpenTK.Vector3d(ps(i).X, ps(i).Y, zg))
+                ca.Add(pg(i))
+                cb.Add(ps(i2))
+                cb.Add(New OpenTK.Vector3d(ps(i2).X, ps(i2).Y, zg))
+                cb.Add(pg(i2))
+                Me.Add_Prism34(ca, cb, Plt, LayNo)
             Next
         End If
     End Sub
@@ -416,29 +417,71 @@ Partial Public Class CaissonM
     End Function
 
     ''' <summary>
-    ''' 四面体を一つ加える。体積のないものは加えない。CPyramid3 の面の向きに合わせて点の順を揃える。
+    ''' 水平な多角形 ps（反時計回り）を z1 から z2 まで押し出す。面積のないものは加えない。
     ''' </summary>
-    Private Sub Add_Tetra(ByVal p0 As OpenTK.Vector3d, ByVal p1 As OpenTK.Vector3d, ByVal p2 As OpenTK.Vector3d, ByVal p3 As OpenTK.Vector3d,
-                          ByVal Plt As AsPltParts, ByVal LayNo As Integer)
-        Dim d As Double = OpenTK.Vector3d.Dot(OpenTK.Vector3d.Cross(p1 - p0, p2 - p0), p3 - p0)
-        If Math.Abs(d) < 0.000000001 Then Exit Sub
-        Dim py As New CPyramid3
-        py.Pnt(0) = p0
-        ' 既定の点の並び（(0,0,0),(0,1,0),(1,0,0),(0,0,1)）では d が負
-        If d < 0 Then
-            py.Pnt(1) = p1
-            py.Pnt(2) = p2
-        Else
-            py.Pnt(1) = p2
-            py.Pnt(2) = p1
-        End If
-        py.Pnt(3) = p3
-        py.LayerNo = LayNo
-        py.cR = -1
-        py.cG = -1
-        py.cB = -1
-        py.cA = -1
-        Plt.Item.Add(py)
+    Private Sub Add_Prism(ByVal ps As List(Of OpenTK.Vector3d), ByVal z1 As Double, ByVal z2 As Double, ByVal Plt As AsPltParts, ByVal LayNo As Integer)
+        If Poly_Area(ps) < 0.000000001 Then Exit Sub
+        Dim sw1 As New CSweptN
+        For Each q As OpenTK.Vector3d In ps
+            sw1.Pnt.Add(New OpenTK.Vector3d(q.X, q.Y, 0))
+        Next
+        sw1.nPnt = sw1.Pnt.Count
+        sw1.Location.X = 0
+        sw1.Location.Y = 0
+        sw1.Location.Z = z1
+        sw1.Length = z2 - z1
+        sw1.hk = Houkou.xy_z
+        sw1.LayerNo = LayNo
+        sw1.cR = -1
+        sw1.cG = -1
+        sw1.cB = -1
+        sw1.cA = -1
+        Plt.Item.Add(sw1)
     End Sub
+
+    ''' <summary>
+    ''' 三角形か四角形の二つの面 pa、pb の対応する頂点を結んだ立体（CPrism34）を加える。体積のないものは
+    ''' 加えず、面の向きが裏返っていれば頂点の順を逆にする。
+    ''' </summary>
+    Private Sub Add_Prism34(ByVal pa As List(Of OpenTK.Vector3d), ByVal pb As List(Of OpenTK.Vector3d), ByVal Plt As AsPltParts, ByVal LayNo As Integer)
+        Dim m As Integer = pa.Count
+        Dim pr As New CPrism34
+        pr.mPnt = m
+        pr.nPnt = 2 * m
+        For i As Integer = 0 To m - 1
+            pr.Pnt(i) = pa(i)
+            pr.Pnt(m + i) = pb(i)
+        Next
+        pr.MakeFace()
+        Dim v As Double = 0
+        For i As Integer = 0 To pr.face_p.Count \ 3 - 1
+            v += CalTool3D.cal_tetrahedron(pr.face_p(i * 3), pr.face_p(i * 3 + 1), pr.face_p(i * 3 + 2), New OpenTK.Vector3d(0, 0, 0))
+        Next
+        If Math.Abs(v) < 0.0000000001 Then Exit Sub
+        If v < 0 Then
+            For i As Integer = 0 To m - 1
+                pr.Pnt(i) = pa(m - 1 - i)
+                pr.Pnt(m + i) = pb(m - 1 - i)
+            Next
+        End If
+        pr.LayerNo = LayNo
+        pr.cR = -1
+        pr.cG = -1
+        pr.cB = -1
+        pr.cA = -1
+        Plt.Item.Add(pr)
+    End Sub
+
+    ''' <summary>
+    ''' 平面上の多角形の面積（頂点の向きによらず正）。
+    ''' </summary>
+    Private Function Poly_Area(ByVal ps As List(Of OpenTK.Vector3d)) As Double
+        Dim a As Double = 0
+        For i As Integer = 0 To ps.Count - 1
+            Dim j As Integer = (i + 1) Mod ps.Count
+            a += ps(i).X * ps(j).Y - ps(j).X * ps(i).Y
+        Next
+        Poly_Area = Math.Abs(a) / 2
+    End Function
 
 End Class
