@@ -43,6 +43,8 @@ Partial Public Class MainForm
 
         TALBEVELData = New Root
         ModelData = New TalbevelBlock
+        ' モデル色設定(プログラムフォルダの色設定ファイル)
+        readColorXML(ColorData)
 
         Panel1.Controls.Add(ModelView.Panel1)
         ' Items(1) is moved first so that Items(0) still points at the original first item; both
