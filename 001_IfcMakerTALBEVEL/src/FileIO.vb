@@ -10,9 +10,12 @@ Imports System.Xml.Serialization
 Partial Public Module FileIO
 
     ''' <summary>
-    ''' The colour table ships beside the exe and is saved back there.
+    ''' The colour table ships beside the exe and is saved back there. The application base is
+    ''' the program folder (Application.StartupPath) when the program runs.
     ''' </summary>
-    Private Const ColorFileName As String = "ColorSetting.xml"
+    Private Function ColorFilePath() As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ColorSetting.xml")
+    End Function
 
     '----------------------------------------------------------------
     ' 概要: データファイル(.ifm)書き込み
@@ -207,7 +210,7 @@ Partial Public Module FileIO
     Public Function readColorXML(ByRef data As Color_Root) As Boolean
         Dim serializer As New XmlSerializer(GetType(Color_Root))
         Try
-            Using sr As New StreamReader(Application.StartupPath & "\" & ColorFileName, True)
+            Using sr As New StreamReader(ColorFilePath(), True)
                 data = CType(serializer.Deserialize(sr), Color_Root)
             End Using
             Return True
@@ -221,7 +224,7 @@ Partial Public Module FileIO
     '----------------------------------------------------------------
     Public Sub writeColorXML(ByVal data As Color_Root)
         Dim serializer As New XmlSerializer(GetType(Color_Root))
-        Using sw As New StreamWriter(Application.StartupPath & "\" & ColorFileName, False, New System.Text.UTF8Encoding(False))
+        Using sw As New StreamWriter(ColorFilePath(), False, New System.Text.UTF8Encoding(False))
             serializer.Serialize(sw, data)
         End Using
     End Sub
