@@ -566,7 +566,8 @@ Public Class AEC_GRID
     End Sub
     Public Sub Set_GridofCol_CheckBox(ByVal ColIndex As Integer)
         Dim BT2 = New DataGridViewCheckBoxColumn
-        BT2.FlatStyle = FlatStyle.Popup
+        ' Mono's check box cell refuses Popup and throws, so the style is left at its default there.
+        If Type.GetType("Mono.Runtime") Is Nothing Then BT2.FlatStyle = FlatStyle.Popup
         ' 既存のコンボボックスの削除
         Columns.RemoveAt(ColIndex)
         ' 変更コンボボックスの追加
@@ -2305,6 +2306,14 @@ EXIT_CmbValClk:
     Public Class dgvRowHeaderCell
         Inherits DataGridViewRowHeaderCell
 
+        ''' <summary>
+        ''' Mono's row header cell keeps its value as a String and throws on any other type, while
+        ''' the program sets row numbers as Integers, so a value is passed on as its text.
+        ''' </summary>
+        Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+            If value IsNot Nothing Then value = CStr(value)
+            Return MyBase.SetValue(rowIndex, value)
+        End Function
 
         ''' <summary>
         ''' The base draws everything except the content, so the default header glyph and text are
