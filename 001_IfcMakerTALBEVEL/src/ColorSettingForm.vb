@@ -107,7 +107,7 @@ Public Class ColorSettingForm
             CellListB = New List(Of DataGridViewCell)
             'グリッド描画
             For i = 0 To .AEC_RowCount - 1
-                Me.AeC_GRID_B.Rows(i).HeaderCell.Value = CStr(i + 1)
+                Me.AeC_GRID_B.Rows(i).HeaderCell.Value = i + 1
                 For j = 0 To Me.AeC_GRID_B.ColumnCount - 1
                     Select Case j
                         Case 0
@@ -211,7 +211,7 @@ Public Class ColorSettingForm
             CellListNU = New List(Of DataGridViewCell)
             'グリッド描画
             For i = 0 To .AEC_RowCount - 1
-                Me.AeC_GRID_NU.Rows(i).HeaderCell.Value = CStr(i + 1)
+                Me.AeC_GRID_NU.Rows(i).HeaderCell.Value = i + 1
                 For j = 0 To Me.AeC_GRID_NU.ColumnCount - 1
                     Select Case j
                         Case 0
