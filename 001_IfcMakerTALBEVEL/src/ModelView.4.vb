@@ -343,7 +343,6 @@ Partial Public Class ModelView
 
         GL.Disable(EnableCap.Lighting)
         GL.LineWidth(2.0F)
-        GL.Begin(BeginMode.Lines)
 
 
         Dim pnts As List(Of List(Of Vector3d))
@@ -655,7 +654,7 @@ Partial Public Class ModelView
         Dim out0 As Vector4d
         OpenTK_MultiplyMatrix4x4ByVector4(out0, m2, in1)
 
-        If Math.Abs(out0.Z) < 0.00001 Then
+        If Math.Abs(out0.W) < 0.00001 Then
             Return 0
         End If
 
