@@ -3,7 +3,7 @@ Imports System.Xml.Serialization
 
 ''' <summary>
 ''' Block input pages (LBlockForm, ArbBlockForm) and the Block menu's register and delete dialogs.
-''' The dialogs are driven through their controls and OK handler, never shown.
+''' The dialogs are shown and driven through their controls and OK button.
 ''' </summary>
 Public Class BlockFormTests
 
@@ -99,7 +99,8 @@ Public Class BlockFormTests
             Assert.Equal(1, f.cFlag)
             f.ComboBoxType.SelectedIndex = typeIndex
             f.TextBoxName.Text = "新規"
-            f.ButtonOK_Click(f.ButtonOK, EventArgs.Empty)
+            f.Show()
+            f.ButtonOK.PerformClick()
             Assert.Equal(0, f.cFlag)
         End Using
         Assert.Equal(2, r.bi.Count)
@@ -144,7 +145,8 @@ Public Class BlockFormTests
             Assert.Equal(1, f.cFlag)
             f.CheckedListBox1.SetItemChecked(0, True)
             f.CheckedListBox1.SetItemChecked(2, True)
-            f.ButtonOK_Click(f.ButtonOK, EventArgs.Empty)
+            f.Show()
+            f.ButtonOK.PerformClick()
             Assert.Equal(0, f.cFlag)
             delList = f.DelList
         End Using

@@ -31,7 +31,7 @@ Public Class BlockDelForm
     ''' <summary>
     ''' OK: チェックしたブロックを削除する
     ''' </summary>
-    Friend Sub ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOK.Click
         DelList.Clear()
         For i As Integer=0 To CheckedListBox1.Items.Count - 1
             If CheckedListBox1.GetItemChecked(i) Then

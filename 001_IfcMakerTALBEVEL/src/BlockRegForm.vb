@@ -24,7 +24,7 @@ Public Class BlockRegForm
     ''' <summary>
     ''' OK: 選択した種類のブロックを 1 つ末尾に追加する
     ''' </summary>
-    Friend Sub ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOK.Click
         ' The new block is seeded so that every page of its type opens: the caisson room and fill
         ' grids index Bs, Ls and SlT by nB and nL, and the backfill grids read SlT(0) of each layer.
         If ComboBoxType.SelectedIndex=0 Then

@@ -67,7 +67,6 @@ Partial Public Class MainForm
 
         ModelView.GetMenuViewSetting()
 
-        ' The tick shows the setting read at start, not only after the first click.
         HpUpdateChkMenuItem.Checked = g_VerCheckFlag
 
         ' The freshly created TALBEVELData is written out at every start.

@@ -54,8 +54,6 @@ Public Class MessageBoxEX
             Dim g1 As Graphics = Graphics.FromImage(bmp1)
             If Me.icon1 = 1 Then
                 g1.DrawIcon(System.Drawing.SystemIcons.Information, 0, 0)
-            ElseIf Me.icon1 = 2 Then
-                g1.DrawIcon(System.Drawing.SystemIcons.Warning, 0, 0)
             Else
                 g1.DrawIcon(System.Drawing.SystemIcons.Error, 0, 0)
             End If

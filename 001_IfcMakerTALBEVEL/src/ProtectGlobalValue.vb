@@ -6,7 +6,8 @@ Public Module ProtectGlobalValue
     Public SP_MODE As Integer               '-1=評価版 1以上=ライセンスあり
     Public g_WebLicense As AECLicense2.Class1
     ' The maker's program number and pass name are not in the code. These neutral placeholders
-    ' are only handed to the licence calls.
+    ' are handed to the licence calls, and ProgramNum is also written into and compared in
+    ' NetKey.DAT (basNetKey.vb).
     Public ProgramNum As Integer = 0
     Public gPassName As String = ""
     Public Srial_No As String               'シリアル番号
