@@ -147,12 +147,16 @@ Public Class FileIOTests
     Public Sub ImportIsFalseOnFilesItCannotRead()
         Dim r As New Root
         Dim bad = Path.Combine(dir, "bad.TJ3")
-        File.WriteAllText(bad, "BLOCK,CAISSON,2,ケーソン,24.0,0,0,0" & vbCrLf & "HEADER,1")
+        Dim sjis = Text.Encoding.GetEncoding("shift_jis")
+        File.WriteAllText(bad, "BLOCK,CAISSON,2,ケーソン,24.0,0,0,0" & vbCrLf & "HEADER,1", sjis)
         Assert.False(readTALBEVEL(bad, r))
-        File.WriteAllText(bad, "BLOCK,CAISSON,2,ケーソン,24.0,0,0,0" & vbCrLf & "DIM,10,x")
+        File.WriteAllText(bad, "BLOCK,CAISSON,2,ケーソン,24.0,0,0,0" & vbCrLf & "DIM,10,x", sjis)
         Assert.False(readTALBEVEL(bad, r))
         ' A footing line on a block type that has no footing.
-        File.WriteAllText(bad, "BLOCK,SLBLOCK,5,傾斜,24.0,0,0,0" & vbCrLf & "FOOT,0,1,1,0")
+        File.WriteAllText(bad, "BLOCK,SLBLOCK,5,傾斜,24.0,0,0,0" & vbCrLf & "FOOT,0,1,1,0", sjis)
+        Assert.False(readTALBEVEL(bad, r))
+        ' A sloped L-block has one buttress (扶壁) only.
+        File.WriteAllText(bad, "BLOCK,SLBLOCK,5,傾斜,24.0,0,0,0" & vbCrLf & "DIM,6,0.5,1,0.5,10,5,0.6,0.3,1,0.5,0.4,2,4", sjis)
         Assert.False(readTALBEVEL(bad, r))
         Assert.False(readTALBEVEL(Path.Combine(dir, "none.TJ3"), r))
         writeXML(bad, AllTypes())

@@ -3,7 +3,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Licence start, registration and NetKey.DAT with the refusing AECLicense2 stand-in. Modal
-''' boxes the code opens are answered by a timer, so no test waits on a box.
+''' boxes the code opens are answered by a timer (Ui.AnswerBoxes), so no test waits on a box.
 ''' </summary>
 Public Class LicenceTests
     Implements IDisposable
@@ -21,35 +21,6 @@ Public Class LicenceTests
         Environment.CurrentDirectory = oldDir
         Directory.Delete(tmpDir, True)
     End Sub
-
-    ''' <summary>
-    ''' Runs job while a timer hands each HpUserSetForm to answer and closes every other modal box
-    ''' (kept as "title:text").
-    ''' </summary>
-    Private Shared Function AnswerBoxes(job As Action, Optional answer As Action(Of HpUserSetForm) = Nothing) As List(Of String)
-        Dim shown As New List(Of String)
-        Dim done As New HashSet(Of Form)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If Not f.Visible OrElse Not done.Add(f) Then Continue For
-                    If TypeOf f Is HpUserSetForm AndAlso answer IsNot Nothing Then
-                        answer(CType(f, HpUserSetForm))
-                    ElseIf f.Modal Then
-                        shown.Add(f.Text & ":" & If(TypeOf f Is MessageBoxEX, CType(f, MessageBoxEX).message2, ""))
-                        f.Close()
-                    End If
-                Next
-            End Sub
-        t.Start()
-        Try
-            job()
-        Finally
-            t.Dispose()
-        End Try
-        Return shown
-    End Function
 
     Private Shared Sub AssertEvaluationMode(shown As List(Of String))
         Assert.Equal(-1, SP_MODE)
@@ -89,17 +60,23 @@ Public Class LicenceTests
         Try
             Assert.Equal("9.8.7", v.LblVersion.Text)
 
+            Dim typed As Boolean() = Nothing
             Dim shown = AnswerBoxes(Sub() v.UserSet_Button.PerformClick(),
-                                    Sub(f)
-                                        f.RdoMode3.Checked = True
-                                        f.TxtSrial.Text = "PPPPS0000D00"
-                                        f.TxtName.Text = "name"
-                                        f.TxtID.Text = "id"
-                                        f.TxtPass.Text = "pass"
-                                        ' Clicked after this tick, so the box it opens gets ticks.
-                                        f.BeginInvoke(New MethodInvoker(AddressOf f.OK_Button.PerformClick))
-                                    End Sub)
+                                    Function(f)
+                                        If Not TypeOf f Is HpUserSetForm Then Return False
+                                        Dim u As HpUserSetForm = f
+                                        ' インターネット opens the user fields.
+                                        u.RdoMode3.PerformClick()
+                                        typed = {u.TxtName.Enabled, u.TxtID.Enabled, u.TxtPass.Enabled}
+                                        u.TxtSrial.Text = "PPPPS0000D00"
+                                        u.TxtName.Text = "name"
+                                        u.TxtID.Text = "id"
+                                        u.TxtPass.Text = "pass"
+                                        u.OK_Button.PerformClick()
+                                        Return True
+                                    End Function)
 
+            Assert.Equal({True, True, True}, typed)
             AssertEvaluationMode(shown)
             Assert.Equal("-1", File.ReadAllLines(keyFile)(1))
         Finally

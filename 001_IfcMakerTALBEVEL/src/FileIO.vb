@@ -58,7 +58,7 @@ Partial Public Module FileIO
     '     種類 CAISSON=ケーソン LBLOCK=L型 SLBLOCK=傾斜型L型 WAVE=直立消波 SECTION=任意形状
     '   DIM,寸法...      CAISSON: B,Sf,Sb,Kb,L,Sl,Sr,Kl,H,Bp,Hn,Up
     '                    LBLOCK : B,Sf,L,H,Bp,Hn,FhBh,FhTL,FhT,nF,Ls
-    '                    SLBLOCK: B,Sf,SfVh,SfSb,L,H,Bp,Hn,FhSh,FhSb,FhT,nF,Ls
+    '                    SLBLOCK: B,Sf,SfVh,SfSb,L,H,Bp,Hn,FhSh,FhSb,FhT,nF,Ls (nF=1)
     '                    WAVE   : B,H,L (矩形の任意形状にする)
     '   ROOMB,幅...      CAISSON の室幅(法直方向)
     '   ROOML,幅...      CAISSON の室幅(法平方向)
@@ -125,6 +125,8 @@ Partial Public Module FileIO
                                 .B = v(0) : .Sf = v(1) : .SfVh = v(2) : .SfSb = v(3)
                                 .L = v(4) : .H = v(5) : .Bp = v(6) : .Hn = v(7)
                                 .FhSh = v(8) : .FhSb = v(9) : .FhT = v(10) : .nF = CInt(v(11)) : .Ls = v(12)
+                                ' 傾斜型L型の扶壁数は 1 のみ (SLBlockForm の壁数リスト)
+                                If .nF <> 1 Then Return False
                             End With
                         ElseIf TypeOf bk Is ArbBlock Then
                             ' 直立消波ブロック: 幅B×高さHの矩形、延長L

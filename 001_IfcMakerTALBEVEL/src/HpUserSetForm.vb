@@ -201,10 +201,10 @@ Public Class HpUserSetForm
     End Sub
 
     Private Sub RdoMode3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RdoMode3.CheckedChanged
-        optMode_Click(2)
+        If RdoMode3.Checked Then optMode_Click(2)
     End Sub
     Private Sub RdoMode4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RdoMode4.CheckedChanged
-        optMode_Click(4)
+        If RdoMode4.Checked Then optMode_Click(4)
     End Sub
 
     Private Sub txtName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtName.GotFocus

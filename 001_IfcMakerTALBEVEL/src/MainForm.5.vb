@@ -22,9 +22,9 @@ Partial Public Class MainForm
 
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 TempFile = OpenFileDialog1.FileName
-                fileName = OpenFileDialog1.FileName
                 LoadResult = readXML(TempFile, TempData)
                 If LoadResult = True Then
+                    fileName = OpenFileDialog1.FileName
                     TALBEVELData = TempData
 
                     'TreeView変更
@@ -121,9 +121,9 @@ Partial Public Class MainForm
 
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 TempFile = OpenFileDialog1.FileName
-                fileName = OpenFileDialog1.FileName
                 LoadResult = readTALBEVEL(TempFile, TempData)
                 If LoadResult = True Then
+                    fileName = OpenFileDialog1.FileName
                     TALBEVELData = TempData
                     For i = 0 To TALBEVELData.bi.Count - 1
                         ' The warning is shown at most once per import, even when several blocks
@@ -320,11 +320,11 @@ outFunction:
             End If
 
 
-            fileName = TempFile
             ' Tries the native format first and falls back to readTALBEVEL. When the fallback succeeds,
             ' TempData holds the imported data used in the Else branch.
             If readXML(TempFile, TempData) = True Then
                 'ファイル読み込み成功
+                fileName = TempFile
                 TALBEVELData = TempData
 
                 'TreeView変更
@@ -411,6 +411,7 @@ outFunction:
                 Call GetRecentFiles()
                 Exit Sub
             Else
+                fileName = TempFile
                 TALBEVELData = TempData
                 For i = 0 To TALBEVELData.bi.Count - 1
                     If TALBEVELData.bi(i).Tp = 4 Or TALBEVELData.bi(i).Tp = 8 Then
