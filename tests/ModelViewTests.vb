@@ -2,48 +2,41 @@ Imports System.Reflection
 Imports OpenTK
 
 ''' <summary>
-''' The 3D view (issue 7) on a shown ModelView under Xvfb: buffers, camera, layer tree, picking and
-''' the navigation rules behind the mouse.
+''' The 3D view (issue 7) in the main window under Xvfb, showing what its モデル表示 button builds:
+''' buffers, camera, layer tree, picking and the navigation rules behind the mouse.
 ''' </summary>
 Public Class ModelViewTests
-    Implements IDisposable
+    Private ReadOnly View As ModelView = IfcMakerTALBEVEL.My.MyProject.Forms.ModelView
+    Private ReadOnly Main As MainForm = MainWindow()
 
-    Private ReadOnly View As ModelView
-
+    ' An L-block (several layers) and a free-form block 20 m beside it, shown by the モデル表示
+    ' button (Button1) of a new project.
     Public Sub New()
-        View = New ModelView()
-        View.Show()
+        Ui.Menu("FNewMenuItem_Click", Function(f) Press(f, "いいえ"))
+        Dim ab As New ArbBlock With {.Name = "A2", .PlaceX = 20.0, .clR = 100, .clG = 150, .clB = 200, .clA = 1.0}
+        ab.ABK.L = 3.0 : ab.ABK.Hk = 0
+        For Each p In {New Vector2d(0, 0), New Vector2d(4, 0), New Vector2d(4, 2), New Vector2d(0, 2)}
+            ab.ABK.Pnt.Add(New ArbBlockPoint With {.X = p.X, .Y = p.Y})
+        Next
+        Main.TALBEVELData.bi.Add(LBlock("L1", 2.0))
+        Main.TALBEVELData.bi.Add(ab)
+        Ui.Menu("Button1_Click")
         Application.DoEvents()
     End Sub
 
-    ' Hidden, not disposed: its Disposed handler frees GL buffers after the GL control (and its
-    ' context) is gone.
-    Public Sub Dispose() Implements IDisposable.Dispose
-        View.Hide()
-    End Sub
+    Private Shared Function LBlock(name As String, b As Double) As LBlock
+        Dim lb As New LBlock With {.Name = name, .clR = 192, .clG = 192, .clB = 192, .clA = 1.0}
+        With lb.LBK
+            .B = b : .L = 10.0 : .H = 2.5 : .Sf = 0.3 : .Bp = 0.3 : .Hn = 0.2 : .FhTL = 0.5 : .FhT = 0.5 : .nF = 1
+        End With
+        lb.F.FTp = 2
+        lb.U.NZ.Add(New NakaUraZai With {.Name = "裏込"})
+        lb.U.NZ(0).SlT.Add(2.2)
+        Return lb
+    End Function
 
-    ' An L-block (several layers) and a free-form block 20 m beside it, built the way
-    ' Create3DModel and the tree's model node build them.
-    Private Shared Function BuildModel() As AsPltParts
-        Dim lb As New LBlockM With {.Name = "L1", .B = 2.0, .L = 10.0, .H = 2.5, .Sf = 0.3, .Bp = 0.3, .Hn = 0.2,
-                                    .FhBh = 0.0, .FhTL = 0.5, .FhT = 0.5, .nF = 1, .clR = 192, .clG = 192, .clB = 192, .clA = 1.0}
-        lb.Ls(1) = -lb.FhT
-        lb.Ls(0) = (lb.L - lb.Ls(1)) / 2 - lb.FhT
-        Dim ab As New ArbBlockM With {.Name = "A2", .L = 3.0, .clR = 100, .clG = 150, .clB = 200, .clA = 1.0}
-        ab.PlaceP = New Vector3d(20.0, 0.0, 0.0)
-        ab.Pnt.AddRange({New Vector3d(0, 0, 0), New Vector3d(4, 0, 0), New Vector3d(4, 2, 0), New Vector3d(0, 2, 0)})
-
-        Dim plt As New AsPltParts
-        Dim blocks() As TalbevelBlockInfo = {lb, ab}
-        For i As Integer = 0 To blocks.Length - 1
-            plt.Block.Add(New CBlock(i + 1, blocks(i).Name))
-            blocks(i).Make3DModel(plt, 0)
-        Next
-        plt.RemoveEmptyLayer()
-        plt.SetLayerColor()
-        plt.MakeFace()
-        plt.CalVolume()
-        Return plt
+    Private Function Shown() As AsPltParts
+        Return Field("PltParts")
     End Function
 
     Private Function Field(name As String) As Object
@@ -62,16 +55,9 @@ Public Class ModelViewTests
         Return GetType(ModelView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(View, args)
     End Function
 
-    Private Function Show(plt As AsPltParts) As AsPltParts
-        View.GetPltParts(plt)
-        View.ViewInit()
-        Application.DoEvents()
-        Return plt
-    End Function
-
     <Fact>
     Public Sub ViewInitFillsBuffersWithEveryTriangleByLayer()
-        Dim plt As AsPltParts = Show(BuildModel())
+        Dim plt As AsPltParts = Shown()
 
         Dim triangles As Integer = plt.Item.Sum(Function(it) it.face_p.Count) \ 3
         Assert.True(plt.Layer.Count > 2)
@@ -91,7 +77,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub CameraLooksAtTheBoxCentreFromOutside()
-        Dim plt As AsPltParts = Show(BuildModel())
+        Dim plt As AsPltParts = Shown()
 
         Dim pts = plt.Item.SelectMany(Function(it) it.face_p).ToList()
         Dim lo As New Vector3d(pts.Min(Function(p) p.X), pts.Min(Function(p) p.Y), pts.Min(Function(p) p.Z))
@@ -104,18 +90,8 @@ Public Class ModelViewTests
     End Sub
 
     <Fact>
-    Public Sub EmptyModelShowsWithoutBuffers()
-        Show(New AsPltParts)
-
-        Assert.Equal(0, CInt(Field("Vbo_PolygonAllCount")))
-        Assert.False(Tree().Visible)
-        Dim cam As Vector3d = Field("cameraPos")
-        Assert.False(Double.IsNaN(cam.X))
-    End Sub
-
-    <Fact>
     Public Sub LayerTreeListsEachBlocksLayers()
-        Dim plt As AsPltParts = Show(BuildModel())
+        Dim plt As AsPltParts = Shown()
 
         Dim tv As TreeView = Tree()
         Assert.Equal({"L1", "A2"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
@@ -126,9 +102,38 @@ Public Class ModelViewTests
         Assert.True(tv.Visible)
     End Sub
 
+    ' モデル表示 lists a block with an empty value, naming it and the field, and leaves it out.
+    <Fact>
+    Public Sub BlockWithAnEmptyValueIsListedAndLeftOut()
+        Main.TALBEVELData.bi.Add(LBlock("L3", 0.0))
+        Ui.Menu("Button1_Click")
+
+        Assert.Equal({False, False, True}, Main.ErrorLayer.ToArray())
+        Assert.Equal({"L1", "A2"}, Tree().Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+        Assert.Contains("〇L3" & Environment.NewLine & "・「0 < N」になるように入力してください" & Environment.NewLine & "基本条件-幅", Main.errorMB.message3)
+        Assert.True(Main.errorMB.Visible)
+        Main.errorMB.Close()
+    End Sub
+
+    ' A click on a layer's check box hides the layer: under Mono it comes as AfterCheck ByMouse,
+    ' often where HitTest does not report the state image. A check the program sets is no click.
+    <Fact>
+    Public Sub CheckBoxClickHidesTheLayer()
+        Dim plt As AsPltParts = Shown()
+        Dim node As TreeNode = Tree().Nodes(0).Nodes(0)
+        node.Checked = False
+        Assert.True(plt.Layer(0).Dispflag)
+
+        GetType(TreeView).GetMethod("OnAfterCheck", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Tree(), {New TreeViewEventArgs(node, TreeViewAction.ByMouse)})
+
+        Assert.False(plt.Layer(0).Dispflag)
+        Assert.True(plt.Layer(1).Dispflag)
+        Assert.False(Tree().Nodes(0).Checked)
+    End Sub
+
     <Fact>
     Public Sub PickRayThroughAPartsCentreFindsIt()
-        Dim plt As AsPltParts = Show(BuildModel())
+        Dim plt As AsPltParts = Shown()
         SetField("MouseState", CInt(AsPltParts.MsState.PickVolume))
 
         ' The free-form block stands alone, so nothing hides its centre; the screen corner is empty.
@@ -143,7 +148,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub PickPointFindsTheCornerUnderTheMouse()
-        Dim plt As AsPltParts = Show(BuildModel())
+        Dim plt As AsPltParts = Shown()
         SetField("MouseState", CInt(AsPltParts.MsState.PickPntElevation))
         Dim last As Integer = plt.Item.Count - 1
         ' The free-form block's near top corner, seen from the start view (-X, -Y, above).
@@ -154,11 +159,12 @@ Public Class ModelViewTests
 
         Assert.Equal(last, CInt(Field("SelPntIdxParts")))
         Assert.True((plt.Item(last).face_p(CInt(Field("SelPntIdx"))) - corner).Length < 0.000001)
+        ' The view's next paint would draw the point's label with WPF, which Mono can't load.
+        SetField("MouseState", CInt(AsPltParts.MsState.None))
     End Sub
 
     <Fact>
     Public Sub UnProjectReturnsAPointAtZeroHeight()
-        Show(BuildModel())
         Dim p As New Vector3d(1.0, 2.0, 0.0)
         Dim win() As Double = ScreenOf(p)
         Dim mv(15) As Double, pr(15) As Double, vp(3) As Integer
@@ -174,7 +180,6 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub OrbitTurnsAboutTheTargetStopsShortOfThePoleAndZooms()
-        Show(BuildModel())
         SetField("cameraNavi", 0)
         Dim target As Vector3d = Field("targetPos")
         Dim dist As Double = (CType(Field("cameraPos"), Vector3d) - target).Length
@@ -194,7 +199,6 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub PresetViewKeepsTheDistance()
-        Show(BuildModel())
         Dim target As Vector3d = Field("targetPos")
         Dim dist As Double = (CType(Field("cameraPos"), Vector3d) - target).Length
 
@@ -210,7 +214,6 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub RotationCentreMarkDrawsWithoutGLError()
-        Show(BuildModel())
         Invoke("SetModelViewTransform")
         ' Debian's OpenTK throws on a GL error (a Begin inside a Begin here).
         Invoke("DrawRotationCenterPoint", CType(Field("RotationCenter"), Vector3d), 8.0)

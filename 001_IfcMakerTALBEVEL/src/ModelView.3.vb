@@ -418,7 +418,7 @@ Partial Public Class ModelView
         End If
     End Sub
     Private Sub As_TreeView1_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles As_TreeView1.AfterCheck
-        If TreeViewClick = True Then
+        If TreeViewClick = True Or e.Action = TreeViewAction.ByMouse Then
             ' The flag is cleared before child or parent nodes are changed. Those changes raise
             ' AfterCheck again, and the cleared flag keeps them from cascading.
             TreeViewClick = False
