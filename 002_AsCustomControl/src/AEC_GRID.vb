@@ -969,6 +969,33 @@ EXIT_CmbFocus:
         End If
 
     End Sub
+    ''' <summary>
+    ''' Mono's text box cell draws its text as a TextBoxControl, which drops a line that does not
+    ''' fit the cell whole (an 11.25 pt font in a 20 px row draws nothing). Under Mono the text is
+    ''' drawn here on one line, clipped to the cell; Windows keeps its own drawing.
+    ''' </summary>
+    Private Sub AEC_GRID_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles Me.CellPainting
+        If Type.GetType("Mono.Runtime") Is Nothing OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
+        Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+        If Not TypeOf cell Is DataGridViewTextBoxCell OrElse cell.IsInEditMode Then Exit Sub
+        '内容（文字）以外の描画
+        e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+        ' Alignment bits: &H111 left, &H222 center, &H444 right; below &H10 top, below &H100 middle.
+        Dim a As Integer = e.CellStyle.Alignment
+        Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or
+            If((a And &H444) <> 0, TextFormatFlags.Right, If((a And &H222) <> 0, TextFormatFlags.HorizontalCenter, TextFormatFlags.Left)) Or
+            If(a >= &H100, TextFormatFlags.Bottom, If(a >= &H10, TextFormatFlags.VerticalCenter, TextFormatFlags.Top))
+        Dim pd As Padding = e.CellStyle.Padding
+        Dim r As New Rectangle(e.CellBounds.X + pd.Left, e.CellBounds.Y + pd.Top,
+                               e.CellBounds.Width - pd.Horizontal - 1, e.CellBounds.Height - pd.Vertical - 1)
+        '文字列の描画（選択時は選択色）
+        If (e.PaintParts And DataGridViewPaintParts.ContentForeground) <> 0 Then
+            TextRenderer.DrawText(e.Graphics, CStr(e.FormattedValue), e.CellStyle.Font, r,
+                                  If((e.State And DataGridViewElementStates.Selected) <> 0,
+                                     e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), flags)
+        End If
+        e.Handled = True
+    End Sub
 
     ''' <summary>
     ''' Numbers rows from the top up to the first empty row and blanks the headers below it.
