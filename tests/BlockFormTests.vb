@@ -158,6 +158,31 @@ Public Class BlockFormTests
         Assert.Equal("D", r.bi(1).Name)
     End Sub
 
+    ' ブロック > 延長一括変更: 全選択 ticks every block but caissons (and L-blocks with two
+    ' buttresses), and OK gives the ticked ones the length.
+    <Fact>
+    Public Sub LengthChangeSetsTheTickedBlocksLength()
+        Dim c As New Caisson With {.Name = "C"}
+        c.CK.L = 8
+        Dim lb As New LBlock With {.Name = "L"}
+        lb.LBK.nF = 1
+        ShowModel({c, lb, New ArbBlock With {.Name = "A"}})
+        Dim m As MainForm = MainWindow()
+        m.errorMB.Close()
+
+        Menu("LengthChgMenuItem_Click", Function(f)
+                                            Dim l As LengthChgForm = f
+                                            l.Button4.PerformClick()
+                                            l.As_TextBox1.Text = "7.5"
+                                            l.Button1.PerformClick()
+                                            Return True
+                                        End Function)
+
+        Assert.Equal(8.0, CType(m.TALBEVELData.bi(0), Caisson).CK.L)
+        Assert.Equal(7.5, CType(m.TALBEVELData.bi(1), LBlock).LBK.L)
+        Assert.Equal(7.5, CType(m.TALBEVELData.bi(2), ArbBlock).ABK.L)
+    End Sub
+
     ' MainForm reads the shown page back before it changes node; an empty name raises 名称エラー.
     <Fact>
     Public Sub EmptyNameOnTheBasicPageSetsEmptyNameFlag()

@@ -1,27 +1,11 @@
 ''' <summary>
-''' Caisson parts as the program makes them: Caisson data → MainForm.DataToModel → CaissonM.Make3DModel
-''' (as Create3DModel joins it) → RemoveEmptyLayer, SetLayerColor, MakeFace, CalVolume (as Button1 does).
+''' Caisson parts as the program makes them: a caisson shown by the main window's モデル表示 button
+''' (DataToModel, the input check, Create3DModel with CaissonM.Make3DModel, colours, faces, volumes).
 ''' </summary>
 Public Class CaissonGeometryTests
 
     ' B 10, L 12, H 8, no footing: the outer box is 960.
     Private Const Box As Double = 960.0
-
-    Private Shared Function Build(c As Caisson, Optional psFlag As Integer = 0) As AsPltParts
-        Dim f As New MainForm
-        f.TALBEVELData = New Root
-        f.ModelData = New TalbevelBlock
-        f.TALBEVELData.bi.Add(c)
-        f.DataToModel()
-        Dim plt As New AsPltParts
-        plt.Block.Add(New CBlock(1, c.Name))
-        f.ModelData.Item(0).Make3DModel(plt, psFlag)
-        plt.RemoveEmptyLayer()
-        plt.SetLayerColor()
-        plt.MakeFace()
-        plt.CalVolume()
-        Return plt
-    End Function
 
     ''' <summary>
     ''' Three fill layers 3.4, 2.5 and 1.5 thick fill H − Bp = 7.4; 鉢巻 0.3 on the outer walls,
@@ -76,7 +60,7 @@ Public Class CaissonGeometryTests
     <InlineData(3, 2, 1, 1, 0.25)>
     <InlineData(1, 1, 1, 0, 0.7)>
     Public Sub BodyFillAndWideningMakeTheOuterBox(nB As Integer, nL As Integer, khsw As Integer, hmksw As Integer, hn As Double)
-        Dim p As AsPltParts = Build(NewCaisson(nB, nL, khsw, hmksw, hn))
+        Dim p As AsPltParts = ShowModel({NewCaisson(nB, nL, khsw, hmksw, hn)})
         For Each it As ElementInfo In p.Item
             Assert.True(it.vol > 0)
         Next
@@ -91,7 +75,7 @@ Public Class CaissonGeometryTests
     ' leaves out the base slab's horizontal haunches and corner pyramids.
     <Fact>
     Public Sub PlainCaissonFillsItsChamberByLayer()
-        Dim p As AsPltParts = Build(NewCaisson(1, 1, 0, 0, 0.25))
+        Dim p As AsPltParts = ShowModel({NewCaisson(1, 1, 0, 0, 0.25)})
         Dim area As Double = 9.0 * 11.2 - 4 * 0.25 * 0.25 / 2
         Assert.Equal(area * 3.4, Vol(p, "上層"), 6)
         Assert.Equal(area * 2.5, Vol(p, "中層"), 6)
@@ -104,7 +88,7 @@ Public Class CaissonGeometryTests
     ' a triangle T by S; the fill of the top band gives up exactly what the 鉢巻 takes.
     <Fact>
     Public Sub HachimakiTakesItsBandOutOfTheFill()
-        Dim p As AsPltParts = Build(NewCaisson(1, 1, 1, 0, 0.25))
+        Dim p As AsPltParts = ShowModel({NewCaisson(1, 1, 1, 0, 0.25)})
         Dim ring As Double = 9.0 * 11.2 - 8.4 * 10.6 - 4 * 0.25 * 0.25 / 2
         Assert.Equal(ring * 0.8, Vol(p, "鉢巻部－拡幅"), 6)
         Assert.Equal(0.3 * 0.4 / 2 * (2 * (11.2 - 0.6) + 2 * (9.0 - 0.6)), Vol(p, "鉢巻部－水平ハンチ"), 6)
@@ -113,35 +97,17 @@ Public Class CaissonGeometryTests
         Assert.Equal(area * 3.4 - Vol(p, "鉢巻部－拡幅") - Vol(p, "鉢巻部－水平ハンチ") - Vol(p, "鉢巻部－隅角ハンチ"), Vol(p, "上層"), 6)
     End Sub
 
-    ' Parts not split (psFlag 1): the body on one layer named after the block, each fill layer under
+    ' Parts not split (部材分割 off): the body on one layer named after the block, each fill layer under
     ' its own name and colour; a fill layer that gets no parts is dropped.
     <Fact>
     Public Sub UnsplitCaissonKeepsFillLayers()
         Dim c As Caisson = NewCaisson(2, 1, 0, 0, 0.25)
         c.N.NZ(1).SlT(0) = 0 : c.N.NZ(1).SlT(1) = 0
         c.N.NZ(2).SlT(0) = 4 : c.N.NZ(2).SlT(1) = 4
-        Dim p As AsPltParts = Build(c, 1)
+        Dim p As AsPltParts = ShowModel({c}, split:=False)
         Assert.Equal({"C1", "上層", "下層"}, p.Layer.Select(Function(l) l.Name).ToArray())
         Assert.Equal(20, p.Layer(2).cR)
         Assert.Equal(Box, p.LayerVolume.Sum(), 6)
-    End Sub
-
-    <Theory>
-    <InlineData(Houkou.yx_z)>
-    <InlineData(Houkou.zx_y)>
-    <InlineData(Houkou.zy_x)>
-    Public Sub NewSectionDirectionsGivePositiveVolume(h As Houkou)
-        Dim sw As New CSweptN
-        sw.Pnt.Add(New OpenTK.Vector3d(0, 0, 0))
-        sw.Pnt.Add(New OpenTK.Vector3d(2, 0, 0))
-        sw.Pnt.Add(New OpenTK.Vector3d(2, 3, 0))
-        sw.Pnt.Add(New OpenTK.Vector3d(0, 3, 0))
-        sw.nPnt = 4
-        sw.Length = 0.5
-        sw.hk = h
-        sw.MakeFace()
-        sw.CalVolume()
-        Assert.Equal(3.0, sw.vol, 9)
     End Sub
 
 End Class

@@ -8,20 +8,16 @@ Imports OpenTK
 Public Class ModelViewTests
     Private ReadOnly View As ModelView = IfcMakerTALBEVEL.My.MyProject.Forms.ModelView
     Private ReadOnly Main As MainForm = MainWindow()
+    Private ReadOnly Model As AsPltParts
 
-    ' An L-block (several layers) and a free-form block 20 m beside it, shown by the モデル表示
-    ' button (Button1) of a new project.
+    ' An L-block (several layers) and a free-form block 20 m beside it.
     Public Sub New()
-        Ui.Menu("FNewMenuItem_Click", Function(f) Press(f, "いいえ"))
         Dim ab As New ArbBlock With {.Name = "A2", .PlaceX = 20.0, .clR = 100, .clG = 150, .clB = 200, .clA = 1.0}
         ab.ABK.L = 3.0 : ab.ABK.Hk = 0
         For Each p In {New Vector2d(0, 0), New Vector2d(4, 0), New Vector2d(4, 2), New Vector2d(0, 2)}
             ab.ABK.Pnt.Add(New ArbBlockPoint With {.X = p.X, .Y = p.Y})
         Next
-        Main.TALBEVELData.bi.Add(LBlock("L1", 2.0))
-        Main.TALBEVELData.bi.Add(ab)
-        Ui.Menu("Button1_Click")
-        Application.DoEvents()
+        Model = ShowModel({LBlock("L1", 2.0), ab})
     End Sub
 
     Private Shared Function LBlock(name As String, b As Double) As LBlock
@@ -33,10 +29,6 @@ Public Class ModelViewTests
         lb.U.NZ.Add(New NakaUraZai With {.Name = "裏込"})
         lb.U.NZ(0).SlT.Add(2.2)
         Return lb
-    End Function
-
-    Private Function Shown() As AsPltParts
-        Return Field("PltParts")
     End Function
 
     Private Function Field(name As String) As Object
@@ -57,7 +49,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub ViewInitFillsBuffersWithEveryTriangleByLayer()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
 
         Dim triangles As Integer = plt.Item.Sum(Function(it) it.face_p.Count) \ 3
         Assert.True(plt.Layer.Count > 2)
@@ -77,7 +69,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub CameraLooksAtTheBoxCentreFromOutside()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
 
         Dim pts = plt.Item.SelectMany(Function(it) it.face_p).ToList()
         Dim lo As New Vector3d(pts.Min(Function(p) p.X), pts.Min(Function(p) p.Y), pts.Min(Function(p) p.Z))
@@ -91,7 +83,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub LayerTreeListsEachBlocksLayers()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
 
         Dim tv As TreeView = Tree()
         Assert.Equal({"L1", "A2"}, tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
@@ -119,7 +111,7 @@ Public Class ModelViewTests
     ' often where HitTest does not report the state image. A check the program sets is no click.
     <Fact>
     Public Sub CheckBoxClickHidesTheLayer()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
         Dim node As TreeNode = Tree().Nodes(0).Nodes(0)
         node.Checked = False
         Assert.True(plt.Layer(0).Dispflag)
@@ -133,7 +125,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub PickRayThroughAPartsCentreFindsIt()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
         SetField("MouseState", CInt(AsPltParts.MsState.PickVolume))
 
         ' The free-form block stands alone, so nothing hides its centre; the screen corner is empty.
@@ -148,7 +140,7 @@ Public Class ModelViewTests
 
     <Fact>
     Public Sub PickPointFindsTheCornerUnderTheMouse()
-        Dim plt As AsPltParts = Shown()
+        Dim plt As AsPltParts = Model
         SetField("MouseState", CInt(AsPltParts.MsState.PickPntElevation))
         Dim last As Integer = plt.Item.Count - 1
         ' The free-form block's near top corner, seen from the start view (-X, -Y, above).

@@ -20,7 +20,16 @@ Public Module Ui
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If Not f.Visible OrElse Not f.Modal OrElse Not done.Add(f) Then Continue For
                     shown.Add(f.Text & ":" & If(TypeOf f Is MessageBoxEX, CType(f, MessageBoxEX).message2, ""))
-                    f.BeginInvoke(New MethodInvoker(Sub() If answer Is Nothing OrElse Not answer(f) Then f.Close()))
+                    f.BeginInvoke(New MethodInvoker(
+                        Sub()
+                            Try
+                                If answer Is Nothing OrElse Not answer(f) Then f.Close()
+                            Catch ex As Exception
+                                ' Kept as a box, so that the job's asserts fail, not the run.
+                                shown.Add("!" & ex.ToString())
+                                f.Close()
+                            End Try
+                        End Sub))
                 Next
             End Sub
         t.Start()
@@ -72,5 +81,19 @@ Public Module Ui
         Dim m As MainForm = MainWindow()
         Dim h As MethodInfo = GetType(MainForm).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance)
         Return AnswerBoxes(Sub() h.Invoke(m, {sender, EventArgs.Empty}), answer)
+    End Function
+
+    ''' <summary>
+    ''' A new project of these blocks, shown by the main window's モデル表示 button (Button1) with
+    ''' 部材分割 (CheckBox1) set to split: the parts the 3D view holds.
+    ''' </summary>
+    Public Function ShowModel(blocks As IEnumerable(Of BlockInfo), Optional split As Boolean = True) As AsPltParts
+        Dim m As MainForm = MainWindow()
+        Menu("FNewMenuItem_Click", Function(f) Press(f, "いいえ"))
+        m.TALBEVELData.bi.AddRange(blocks)
+        m.CheckBox1.Checked = split
+        Menu("Button1_Click")
+        Application.DoEvents()
+        Return GetType(ModelView).GetField("PltParts", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(IfcMakerTALBEVEL.My.MyProject.Forms.ModelView)
     End Function
 End Module
