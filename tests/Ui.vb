@@ -42,13 +42,16 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' A file dialog: types path into its file name box and presses 開く/保存.
+    ''' A file dialog: types the folder of path into its file name box and presses 開く/保存 to go
+    ''' there (Mono's dialog takes no full path while it shows its Desktop), then the file name.
     ''' </summary>
     Public Function ChooseFile(f As Form, path As String) As Boolean
         Dim name = f.Controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
         If name Is Nothing Then Return False
-        name.Text = path
-        CType(f.AcceptButton, Button).PerformClick()
+        For Each part In {IO.Path.GetDirectoryName(path), IO.Path.GetFileName(path)}
+            name.Text = part
+            CType(f.AcceptButton, Button).PerformClick()
+        Next
         Return True
     End Function
 
