@@ -158,6 +158,9 @@ Public Class FileIOTests
         ' A sloped L-block has one buttress (扶壁) only.
         File.WriteAllText(bad, "BLOCK,SLBLOCK,5,傾斜,24.0,0,0,0" & vbCrLf & "DIM,6,0.5,1,0.5,10,5,0.6,0.3,1,0.5,0.4,2,4", sjis)
         Assert.False(readTALBEVEL(bad, r))
+        ' An L-block has one or two buttresses.
+        File.WriteAllText(bad, "BLOCK,LBLOCK,2,L型Y,24.0,0,0,0" & vbCrLf & "DIM,6.0,0.5,10.0,5.0,0.6,0.3,4.0,3.0,0.4,3,1.0", sjis)
+        Assert.False(readTALBEVEL(bad, r))
         Assert.False(readTALBEVEL(Path.Combine(dir, "none.TJ3"), r))
         writeXML(bad, AllTypes())
         Assert.False(readTALBEVEL(bad, r))

@@ -57,7 +57,7 @@ Partial Public Module FileIO
     '   BLOCK,種類,Tp,名称,単重,配置X,配置Y,配置Z    ブロックの始まり
     '     種類 CAISSON=ケーソン LBLOCK=L型 SLBLOCK=傾斜型L型 WAVE=直立消波 SECTION=任意形状
     '   DIM,寸法...      CAISSON: B,Sf,Sb,Kb,L,Sl,Sr,Kl,H,Bp,Hn,Up
-    '                    LBLOCK : B,Sf,L,H,Bp,Hn,FhBh,FhTL,FhT,nF,Ls
+    '                    LBLOCK : B,Sf,L,H,Bp,Hn,FhBh,FhTL,FhT,nF,Ls (nF=1,2)
     '                    SLBLOCK: B,Sf,SfVh,SfSb,L,H,Bp,Hn,FhSh,FhSb,FhT,nF,Ls (nF=1)
     '                    WAVE   : B,H,L (矩形の任意形状にする)
     '   ROOMB,幅...      CAISSON の室幅(法直方向)
@@ -119,6 +119,8 @@ Partial Public Module FileIO
                                 .B = v(0) : .Sf = v(1) : .L = v(2) : .H = v(3)
                                 .Bp = v(4) : .Hn = v(5) : .FhBh = v(6) : .FhTL = v(7)
                                 .FhT = v(8) : .nF = CInt(v(9)) : .Ls = v(10)
+                                ' L型の扶壁数は 1 か 2 (LBlockForm の壁数リスト)
+                                If .nF <> 1 AndAlso .nF <> 2 Then Return False
                             End With
                         ElseIf TypeOf bk Is SLBlock Then
                             With CType(bk, SLBlock).SLBK
