@@ -363,7 +363,7 @@ Partial Public Class CaissonForm
 
     Private Sub AeC_GRIDN_NZ_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles AeC_GRIDN_NZ.CellContentClick
         With AeC_GRIDN_NZ
-            If e.ColumnIndex = .ColumnCount - 2 Then
+            If e.ColumnIndex = .ColumnCount - 2 AndAlso e.RowIndex >= 0 Then
                 Dim cd As New ColorDialog()
                 ' ColorDialog.CustomColors takes integers in BGR order, so the RGB values are
                 ' converted.
