@@ -187,8 +187,23 @@ Public Class FileIOTests
             Assert.True(readColorXML(c2))
             Assert.Equal(1, c2.cs.NakaUra(5).R)
             Assert.Equal(23.5, c2.cs.Body(8).Wt)
+
+            ' モデル色設定: a cleared R cell is taken as 0, and OK saves the main window's table.
+            Menu("ModelColorMenuItem_Click",
+                 Function(d)
+                     Dim g As As_CustomControl.AEC_GRID = CType(d, ColorSettingForm).AeC_GRID_NU
+                     g.CurrentCell = g(2, 5)
+                     g.BeginEdit(True)
+                     g.EditingControl.Text = ""
+                     g.EndEdit()
+                     Return Press(d, "OK")
+                 End Function)
+            Assert.True(readColorXML(c2))
+            Assert.Equal(0, c2.cs.NakaUra(5).R)
+            Assert.Equal(MainWindow().ColorData.cs.Body(8).Wt, c2.cs.Body(8).Wt)
         Finally
             File.WriteAllBytes(f, shipped)
+            readColorXML(MainWindow().ColorData)
         End Try
     End Sub
 

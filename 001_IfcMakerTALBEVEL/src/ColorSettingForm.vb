@@ -245,7 +245,7 @@ Public Class ColorSettingForm
     Private Sub AeC_GRID_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles AeC_GRID_B.CellContentClick, AeC_GRID_NU.CellContentClick
         ' Column 6 is the palette button. The offsets below assume the fixed layout: -4 is R (2),
         ' -3 is G (3), -2 is B (4) and -1 is the swatch (5). Moving any column breaks them.
-        If e.ColumnIndex = 6 Then
+        If e.ColumnIndex = 6 And e.RowIndex >= 0 Then
             Dim cd As ColorDialog = New ColorDialog
             Dim DMR, DMG, DMB As Integer
             DMR = 0
@@ -314,12 +314,25 @@ Public Class ColorSettingForm
     Private Sub Button_OK_Click(sender As Object, e As EventArgs) Handles Button_OK.Click
         Dim i As Integer
         Dim j As Integer
+        Dim wt As Double
+        For i = 0 To Me.AeC_GRID_B.RowCount - 1
+            If Not Double.TryParse(Convert.ToString(Me.AeC_GRID_B.Item(1, i).Value), wt) Then
+                Me.AeC_GRID_B.CurrentCell = Me.AeC_GRID_B.Item(1, i)
+                Exit Sub
+            End If
+        Next
+        For i = 0 To Me.AeC_GRID_NU.RowCount - 1
+            If Not Double.TryParse(Convert.ToString(Me.AeC_GRID_NU.Item(1, i).Value), wt) Then
+                Me.AeC_GRID_NU.CurrentCell = Me.AeC_GRID_NU.Item(1, i)
+                Exit Sub
+            End If
+        Next
         With Me.AeC_GRID_B
             For i = 0 To .RowCount - 1
                 ' ColumnCount - 3 = 4, so only columns 0 to 4 are read back; the swatch and
                 ' palette columns are display only. Double.Parse and Integer.Parse use the current
-                ' culture, and a cell that does not parse throws before the later rows are
-                ' written.
+                ' culture. The unit weights were checked above, and CellEndEdit keeps R, G and B
+                ' integers.
                 For j = 0 To .ColumnCount - 3
                     Select Case j
                         Case 0
@@ -444,8 +457,12 @@ Public Class ColorSettingForm
             With Me.AeC_GRID_B
                 ' Beyond column 1 only columns 2 to 4 (R, G, B) are editable, so this clamps each
                 ' colour component to 0..255. Color.FromArgb below throws ArgumentException
-                ' outside that range. The cell text must parse as an integer.
+                ' outside that range. Text that does not parse as an integer is set to 0.
                 If e.ColumnIndex > 1 Then
+                    Dim DMV As Integer
+                    If Not Integer.TryParse(Convert.ToString(.Item(e.ColumnIndex, e.RowIndex).Value), DMV) Then
+                        .Item(e.ColumnIndex, e.RowIndex).Value = 0
+                    End If
                     If Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) > 255 Then
                         .Item(e.ColumnIndex, e.RowIndex).Value = 255
                     ElseIf Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) < 0 Then
@@ -475,6 +492,10 @@ Public Class ColorSettingForm
         ElseIf sender Is Me.AeC_GRID_NU Then
             With Me.AeC_GRID_NU
                 If e.ColumnIndex > 1 Then
+                    Dim DMV As Integer
+                    If Not Integer.TryParse(Convert.ToString(.Item(e.ColumnIndex, e.RowIndex).Value), DMV) Then
+                        .Item(e.ColumnIndex, e.RowIndex).Value = 0
+                    End If
                     If Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) > 255 Then
                         .Item(e.ColumnIndex, e.RowIndex).Value = 255
                     ElseIf Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) < 0 Then
@@ -498,8 +519,10 @@ Public Class ColorSettingForm
                 .Item(5, e.RowIndex).Style.SelectionForeColor = Color.FromArgb(DMR, DMG, DMB)
             End With
         End If
-        ' Set after an edit so that the move which commits it also skips read-only cells, even
-        ' when the grid raised no KeyDown.
-        EnterTabFlag = 1
+        ' Set after an edit committed without the mouse so that the move which commits it also
+        ' skips read-only cells, even when the grid raised no KeyDown.
+        If Control.MouseButtons = System.Windows.Forms.MouseButtons.None Then
+            EnterTabFlag = 1
+        End If
     End Sub
 End Class
