@@ -632,7 +632,7 @@ Public Class LBlockM
             ' straight sweep therefore stops at the haunch top, and the band below is built from
             ' the haunch-shaped prisms further down.
             If (Zs < PlaceP.Z + Bp + Hn) Then '高さ
-                LL = Pz - (PlaceP.Z + Bp + Hn)
+                LL = Math.Max(0.0#, Pz - (PlaceP.Z + Bp + Hn))
             Else
                 LL = Pz - Zs
             End If
@@ -646,7 +646,7 @@ Public Class LBlockM
             PP1.Location.Y = 0.0
             PP1.Location.Z = Pz
             ' A sweep of zero height is not added. This happens when the layer has no thickness or
-            ' its top already sits at the haunch top.
+            ' its top already sits at or below the haunch top.
             If Math.Abs(LL) < 0.00001 Then
             Else
                 ' The outline points are stored at Z = 0 and lifted to Pz through Location, so the
@@ -660,9 +660,9 @@ Public Class LBlockM
                 PP1.cA = -1
                 Plt.Item.Add(PP1)
             End If
-            ' When the layer reaches below the haunch top, the band from the haunch top down to
+            ' When the layer crosses the haunch top, the band from the haunch top down to
             ' the slab top PlaceP.Z + Bp is filled completely, whatever the value of Zs.
-            If (Zs < PlaceP.Z + Bp + Hn) Then
+            If (Zs < PlaceP.Z + Bp + Hn) AndAlso (Pz >= PlaceP.Z + Bp + Hn) Then
                 p(0).X = Xs + Sf
                 p(0).Y = PlaceP.Y
                 p(0).Z = PlaceP.Z + Bp + Hn
@@ -806,7 +806,7 @@ Public Class LBlockM
             p(4).Y = p(0).Y
             p(4).Z = p(0).Z
             If (Zs < PlaceP.Z + Bp + Hn) Then '高さ
-                LL = Pz - (PlaceP.Z + Bp + Hn)
+                LL = Math.Max(0.0#, Pz - (PlaceP.Z + Bp + Hn))
             Else
                 LL = Pz - Zs
             End If
@@ -830,7 +830,7 @@ Public Class LBlockM
                 PP2.cA = -1
                 Plt.Item.Add(PP2)
             End If
-            If (Zs < PlaceP.Z + Bp + Hn) Then
+            If (Zs < PlaceP.Z + Bp + Hn) AndAlso (Pz >= PlaceP.Z + Bp + Hn) Then
                 p(0).X = Xs + Sf
                 p(0).Y = PlaceP.Y + L
                 p(0).Z = PlaceP.Z + Bp + Hn
@@ -980,7 +980,7 @@ Public Class LBlockM
                 ' needed once the layers have been added.
                 Nn = 6
                 If (Zs < PlaceP.Z + Bp + Hn) Then '高さ
-                    LL = Pz - (PlaceP.Z + Bp + Hn)
+                    LL = Math.Max(0.0#, Pz - (PlaceP.Z + Bp + Hn))
                 Else
                     LL = Pz - Zs
                 End If
@@ -1006,7 +1006,7 @@ Public Class LBlockM
                 End If
                 ' Below the haunch top, this builds three prisms: the band along the wall foot,
                 ' and one along each buttress-foot haunch, each following the haunch slope.
-                If (Zs < PlaceP.Z + Bp + Hn) Then
+                If (Zs < PlaceP.Z + Bp + Hn) AndAlso (Pz >= PlaceP.Z + Bp + Hn) Then
                     p(0).X = Xs + Sf
                     p(0).Y = PlaceP.Y + Ls(0) + FhT + Hn
                     p(0).Z = PlaceP.Z + Bp + Hn
