@@ -45,7 +45,7 @@ Partial Public Class MainForm
         If WD.CK.L <= 0 Then
             erL1.Add("基本条件-延長")
         End If
-        If WD.CK.Sl <= 0 Then
+        If WD.CK.Sl <= 0 Or WD.CK.Sr <= 0 Then
             erL1.Add("基本条件-側壁厚(法平)")
         End If
         If Not WD.CS.nL = 1 Then
