@@ -183,6 +183,36 @@ Public Class BlockFormTests
         Assert.Equal(7.5, CType(m.TALBEVELData.bi(2), ArbBlock).ABK.L)
     End Sub
 
+    ' Deleting the shown block leaves no page and no node selected; 延長一括変更 then only changes
+    ' the lengths.
+    <Fact>
+    Public Sub LengthChangeAfterTheShownBlockIsDeleted()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".ifm")
+        Dim r As New Root
+        r.bi.Add(New ArbBlock With {.Name = "A"})
+        r.bi.Add(New ArbBlock With {.Name = "B"})
+        writeXML(file, r)
+        Menu("FOpenMenuItem_Click", Function(f) ChooseFile(f, file) OrElse Press(f, "いいえ"))
+        IO.File.Delete(file)
+        Dim m As MainForm = MainWindow()
+        AnswerBoxes(Sub() m.TreeView1.SelectedNode = m.TreeView1.Nodes(0).Nodes(1).Nodes(0))
+
+        Menu("BlockDelMenuItem_Click", Function(f)
+                                           Dim d As BlockDelForm = f
+                                           d.CheckedListBox1.SetItemChecked(1, True)
+                                           d.ButtonOK.PerformClick()
+                                           Return True
+                                       End Function)
+        Menu("LengthChgMenuItem_Click", Function(f)
+                                            Dim l As LengthChgForm = f
+                                            l.Button4.PerformClick()
+                                            l.As_TextBox1.Text = "6"
+                                            l.Button1.PerformClick()
+                                            Return True
+                                        End Function)
+        Assert.Equal(6.0, CType(m.TALBEVELData.bi.Single(), ArbBlock).ABK.L)
+    End Sub
+
     ' MainForm reads the shown page back before it changes node; an empty name raises 名称エラー.
     <Fact>
     Public Sub EmptyNameOnTheBasicPageSetsEmptyNameFlag()

@@ -15,11 +15,7 @@ Public Class IfcExportTests
         End Using
     End Function
 
-    <Fact>
-    Public Sub ExportWritesTheModelFileAndOneProxyPerLayer()
-        Dim f As New MainForm
-        f.TALBEVELData = New Root
-        f.ModelData = New TalbevelBlock
+    Private Shared Function Caisson() As Caisson
         Dim c As New Caisson
         c.Name = "函1"
         c.CK.B = 10 : c.CK.Sf = 0.5 : c.CK.Sb = 0.5 : c.CK.L = 8 : c.CK.Sl = 0.5 : c.CK.Sr = 0.5
@@ -27,9 +23,17 @@ Public Class IfcExportTests
         c.CS.nB = 1 : c.CS.nL = 1 : c.CS.Bs.Add(9) : c.CS.Ls.Add(7)
         c.F.FTp = 4
         Dim nz As New NakaUraZai
-        nz.Name = "中詰" : nz.SlT.Add(5)
+        nz.Name = "中詰" : nz.SlT.Add(5.4)
         c.N.NZ.Add(nz)
-        f.TALBEVELData.bi.Add(c)
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub ExportWritesTheModelFileAndOneProxyPerLayer()
+        Dim f As New MainForm
+        f.TALBEVELData = New Root
+        f.ModelData = New TalbevelBlock
+        f.TALBEVELData.bi.Add(Caisson())
         Dim lb As New LBlock
         lb.Name = "L, 1'"
         lb.PlaceX = 20 : lb.clR = 10 : lb.clG = 120 : lb.clB = 250 : lb.clA = 0.5
@@ -57,5 +61,26 @@ Public Class IfcExportTests
             .Select(Function(m) Regex.Replace(m.Groups(1).Value, "\\X2\\([0-9A-F]+)\\X0\\", hex).Replace("''", "'")).ToList()
         File.Delete(basePath & ".ifc")
         Assert.Equal(p.Layer.Select(Function(la) p.Block(la.BlockNo - 1).Name & " " & la.Name).ToList(), names)
+    End Sub
+
+    ' The menu item (はい: keep the place) writes <name>_volume.csv and hands <folder>\<name> to
+    ' the converter, also in a folder whose name holds a dot. The handler runs the converter from
+    ' Application.StartupPath, the test host's folder here: the program's converter stands there.
+    <Fact>
+    Public Sub ExportMenuWritesBesideTheDataFile()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ifc." & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim converter As String = Path.Combine(Application.StartupPath, "IfcConverter.exe")
+        File.Copy(Path.Combine(progDir, "IfcConverter.exe"), converter, True)
+        Try
+            ShowModel({Caisson()})
+            MainWindow().fileName = Path.Combine(folder, "wall.ifm")
+            Dim shown = Menu("IFCdataMenuItem_Click", Function(d) Press(d, "はい"))
+            Assert.Equal("保存確認:", Assert.Single(shown))
+            Assert.Equal({"wall_volume.csv"}, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))
+        Finally
+            File.Delete(converter)
+            Directory.Delete(folder, True)
+        End Try
     End Sub
 End Class

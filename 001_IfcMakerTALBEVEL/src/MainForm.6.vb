@@ -417,7 +417,7 @@ Partial Public Class MainForm
         Else
             ' Without a model view, the basic conditions panel is reloaded so that it shows the
             ' new length.
-            If TreeView1.SelectedNode.Text = "基本条件" Then
+            If BlockNo >= 0 AndAlso TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Text = "基本条件" Then
                 If TypeOf (TALBEVELData.bi(BlockNo)) Is Caisson Then
                     CaissonForm.DataToControl_CK(CType(TALBEVELData.bi(BlockNo), Caisson))
                 ElseIf TypeOf (TALBEVELData.bi(BlockNo)) Is LBlock Then
@@ -444,6 +444,12 @@ Partial Public Class MainForm
             LengthChgMenuItem.Enabled = False
         End If
     End Sub
+    '----------------------------------------------------------------
+    ' 概要: フォルダ＋ファイル名の最初の「.」より前
+    '----------------------------------------------------------------
+    Private Function SplitBasePath(ByVal fullName As String) As String()
+        Return New String() {System.IO.Path.Combine(System.IO.Path.GetDirectoryName(fullName), System.IO.Path.GetFileName(fullName).Split("."c)(0))}
+    End Function
     '----------------------------------------------------------------
     ' 概要: ＩＦＣデータ出力メニュー
     '----------------------------------------------------------------
@@ -488,10 +494,10 @@ Partial Public Class MainForm
                 result = New MessageBoxYNC("保存確認", "IFCデータを「" & Application.StartupPath & "\無題.ifc」に出力します。" &
                                            vbNewLine & "保存先を変更せずに出力しますか。", MessageBoxImageYNC.Question, MessageBoxDefaultYNC.YES)
             Else
-                ' The base path is everything before the first "." in the full file name. For
+                ' The base path is the folder plus the file name up to its first ".". For
                 ' example, C:\data\wall.talbevel gives C:\data\wall, so the outputs are wall.ifc and
                 ' wall_volume.csv. The volume CSV built further down uses the same base.
-                tmpFile = fileName.Split("."c)
+                tmpFile = SplitBasePath(fileName)
                 ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile(0) & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
                 result = New MessageBoxYNC("保存確認", "IFCデータを「" & tmpFile(0) & ".ifc」に出力します。" &
                                            vbNewLine & "保存先を変更せずに出力しますか。", MessageBoxImageYNC.Question, MessageBoxDefaultYNC.YES)
@@ -503,7 +509,7 @@ Partial Public Class MainForm
                 If fileName = "" Then
                     writeVolume(Parts, Application.StartupPath & "\無題_volume.csv")
                 Else
-                    tmpFile = fileName.Split("."c)
+                    tmpFile = SplitBasePath(fileName)
                     writeVolume(Parts, tmpFile(0) & "_volume.csv")
                 End If
             ElseIf result.result = ufcYNC.NO Then
@@ -525,15 +531,17 @@ Partial Public Class MainForm
                 ' The chosen file name is split at its first "." as well, and that base is passed
                 ' to the converter in place of the one set above.
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    tmpFile = SaveFileDialog1.FileName.Split("."c)
+                    tmpFile = SplitBasePath(SaveFileDialog1.FileName)
                     ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile(0) & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
 
                     writeVolume(Parts, tmpFile(0) & "_volume.csv")
 
                 Else
+                    result.Dispose()
                     Exit Sub
                 End If
             Else
+                result.Dispose()
                 Exit Sub
             End If
             result.Dispose()
