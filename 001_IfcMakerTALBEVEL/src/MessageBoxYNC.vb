@@ -1,6 +1,6 @@
 Public Class MessageBoxYNC
     Public message1, message2 As String
-    Public result As Integer
+    Public result As Integer = 2
     Public mode As Integer   'yesnocancel=0 yescancel=1 yesno=2
     Public icon1 As Integer 'icon none=0 info=1 warning=2 error=3 question=4
     Public spaceX As Integer = 35
@@ -135,7 +135,7 @@ Public Class MessageBoxYNC
     End Sub
 
     ''' <summary>
-    ''' result is 0 until a button is clicked, the same value Button1 sets.
+    ''' result is 2 until a button is clicked, the same value Button3 sets.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.result = 0
