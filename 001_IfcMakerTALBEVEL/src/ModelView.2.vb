@@ -113,6 +113,10 @@ Partial Public Class ModelView
 
         ' GenTexture needs a current GL context, so this must run after GlControl1_Load has made
         ' one current.
+        GL.DeleteTexture(VolTextureID)
+        GL.DeleteTexture(PntTextureID)
+        GL.DeleteTexture(LenTextureID)
+        GL.DeleteTexture(LenP1TextureID)
         VolTextureID = GL.GenTexture()
         PntTextureID = GL.GenTexture()
         LenTextureID = GL.GenTexture()
