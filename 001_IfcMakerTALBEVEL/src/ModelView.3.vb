@@ -337,7 +337,7 @@ Partial Public Class ModelView
 
     Private Sub GlControl1_MouseUp(sender As Object, e As MouseEventArgs) Handles GlControl1.MouseUp
         ' Only navigation ends on release. Pick modes stay active until a right click.
-        If MouseState <= AsPltParts.MsState.DirectPick Then
+        If MouseState < AsPltParts.MsState.DirectPick Then
             MouseState = AsPltParts.MsState.None
             GlControl1.Refresh()
             If PltParts.Layer.Count > 0 Then
