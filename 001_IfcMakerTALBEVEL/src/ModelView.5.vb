@@ -18,6 +18,7 @@ Partial Public Class ModelView
         GL.GetDouble(GetPName.ModelviewMatrix, modelMatrix)
 
         'モデル座標のZ軸をスクリーン座標のY軸に重ねる
+        If modelMatrix.M13 = 0.0 AndAlso modelMatrix.M23 = 0.0 Then Return
         Dim screenUp As New Vector3d(-modelMatrix.M23, modelMatrix.M13, 0.0)
         ' M13 and M23 must not both be zero, or this vector has no length to normalize.
         screenUp.Normalize()
@@ -97,7 +98,7 @@ Partial Public Class ModelView
 
         ' Sorts by descending camera distance, so the farthest layers come first and nearer ones
         ' are drawn over them.
-        ViewOrderList.Sort(Function(a, b) CInt(b.DT - a.DT))
+        ViewOrderList.Sort(Function(a, b) b.DT.CompareTo(a.DT))
 
     End Sub
 
