@@ -66,6 +66,7 @@ Namespace My
                     Case 0              '最新バージョン
                         Exit Do
                     Case 259
+                        Exit Do
 
                     ' Exit code 3 ends this process at once through End, so the main form never
                     ' opens.
