@@ -387,7 +387,7 @@ Public Class SLBlockForm
                 AeC_GRIDU_LT.Columns(i).Visible=False
             Next
         Else
-            AeC_GRIDU_NZ.Columns(1).HeaderCell.Value="層厚B" + vbCrLf + "(m)"
+            AeC_GRIDU_NZ.Columns(1).HeaderCell.Value="層厚A" + vbCrLf + "(m)"
             For i As Integer=2 To AeC_GRIDU_NZ.ColumnCount - 4
                 AeC_GRIDU_NZ.Columns(i).Visible=True
                 AeC_GRIDU_LT.Columns(i).Visible=True
