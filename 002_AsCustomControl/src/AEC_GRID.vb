@@ -689,6 +689,7 @@ Public Class AEC_GRID
             ' Commits the edit first, so CellEndEdit formats the value before the current cell
             ' moves.
             Me.EndEdit()
+            If Me.CurrentCell Is Nothing Then Return False
             Dim iCol As Integer, iRow As Integer, n As Integer
             iRow = Me.CurrentCell.RowIndex
             iCol = Me.CurrentCell.ColumnIndex
@@ -845,7 +846,7 @@ EXIT_CmbFocus:
                         Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Format(Cell_MAX_Value, "######0.000")
                     End If
                 End If
-                If Cell_MIN_Value <> 0 Then
+                If Cell_MIN_Value <> 0 AndAlso Rows(e.RowIndex).Cells(e.ColumnIndex).Value <> "" AndAlso Rows(e.RowIndex).Cells(e.ColumnIndex).Value <> "--" Then
                     If Cell_MIN_Value > Val(Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
                         Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Format(Cell_MIN_Value, "######0.000")
                     End If
@@ -1272,6 +1273,7 @@ EXIT_CmbFocus:
                     End If
                 Else
                     Rows(vRow).Cells(iCol).ReadOnly = False
+                    Rows(vRow).Cells(iCol).Style.ForeColor = Columns(iCol).DefaultCellStyle.ForeColor
                     Rows(vRow).Cells(iCol).Style.SelectionForeColor = Selected_FrColor
                     If TypeOf (Columns(iCol)) Is DataGridViewCheckBoxColumn Then
                         If Rows(vRow).Cells(iCol).Value = True Then
@@ -1511,7 +1513,17 @@ EXIT_CmbFocus:
         Next iCol
 
         For iCol = 0 To ColumnCount - 1
-            strMoji = ImgValue(vRow, iCol).ToString
+            If TypeOf (Columns(iCol)) Is DataGridViewImageColumn Then
+                strMoji = ImgValue(vRow, iCol).ToString
+            ElseIf Me(iCol, vRow).Value = Nothing Then
+                strMoji = ""
+            ElseIf TypeOf (Me(iCol, vRow).Value) Is Boolean Then
+                strMoji = Me(iCol, vRow).Value.ToString
+            ElseIf Me(iCol, vRow).Value <> "" Then
+                strMoji = Me(iCol, vRow).Value.ToString
+            Else
+                strMoji = ""
+            End If
             For iRow = 0 To GyoEdit(iCol).Np - 1
                 If strMoji = GyoEdit(iCol).G_Flg(iRow).Moji Then
                     For nc = 0 To ColumnCount - 1
@@ -1778,7 +1790,7 @@ EXIT_CmbFocus:
                     Next
                     ReDim Preserve BufStr_W(iCol - 2)
                     iCol = BufStr_W.Length
-                    iRow = iloop
+                    iRow = iRow - 1
                 Else
                     iloop = iRow
                 End If
@@ -1800,6 +1812,7 @@ EXIT_CmbFocus:
                             If Me.Columns(iCol1).Visible Then Exit For
                             iloop = iloop + 1
                         Next
+                        If iCol > Me.ColumnCount - 1 Then Continue For
                         ' With AEC_CellPst_ReadOnlyFlg on, read-only cells keep their values;
                         ' otherwise the paste writes into them as well.
                         If CellPst_ReadOnlyFlg = False Then
@@ -1931,7 +1944,7 @@ EXIT_CmbFocus:
                     Next
                     ReDim Preserve BufStr_W(iCol - 2)
                     iCol = BufStr_W.Length
-                    iRow = iloop
+                    iRow = iRow - 1
                 Else
                     iloop = iRow
                 End If
