@@ -536,7 +536,7 @@ Public Class SLBlockForm
         With AeC_GRIDU_NZ
             ' The button column writes to the swatch column on its left. All four colours are set
             ' so the cell looks the same whether or not it is selected.
-            If e.ColumnIndex=.ColumnCount - 2 Then
+            If e.ColumnIndex=.ColumnCount - 2 AndAlso e.RowIndex >= 0 Then
                 Dim ColorDialog1 As New ColorDialog
                 ColorDialog1.CustomColors=New Integer() {CalTool.RGBToIntBGR(221, 221, 221), CalTool.RGBToIntBGR(192, 192, 192), CalTool.RGBToIntBGR(198, 89, 17), CalTool.RGBToIntBGR(10, 192, 192),
                     CalTool.RGBToIntBGR(255, 230, 153), CalTool.RGBToIntBGR(237, 125, 29), CalTool.RGBToIntBGR(248, 203, 173), CalTool.RGBToIntBGR(255, 192, 0), CalTool.RGBToIntBGR(198, 89, 17)}
