@@ -117,4 +117,22 @@ Public Class FileMenuTests
         Assert.Equal("memo", File.ReadAllText(memo))
         Assert.Equal(project, m.fileName)
     End Sub
+
+    ' 上書き保存 of an imported .TJ3 asks for an .ifm name and leaves the .TJ3 as it was, also in a
+    ' folder whose name holds a dot.
+    <Fact>
+    Public Sub SaveOfAnImportAsksForAnIfmName()
+        Dim folder As String = Path.Combine(dir, "v1.2")
+        Directory.CreateDirectory(folder)
+        Dim tj3 As String = Path.Combine(folder, "wall.TJ3")
+        Dim lines As String() = {"BLOCK,SECTION,9,上部工,24.0,0,0,0", "PNT,0,0", "PNT,10,0", "PNT,10,2"}
+        File.WriteAllLines(tj3, lines, Text.Encoding.GetEncoding("shift_jis"))
+        Menu("FOpenASMenuItem_Click", Function(f) ChooseFile(f, tj3))
+        Assert.Equal({"上部工"}, Blocks())
+
+        Dim ifm As String = Path.Combine(dir, "wall3.ifm")
+        Menu("FSaveMenuItem_Click", Function(f) ChooseFile(f, ifm))
+        Assert.Equal(lines, File.ReadAllLines(tj3, Text.Encoding.GetEncoding("shift_jis")))
+        Assert.Equal(ifm, m.fileName)
+    End Sub
 End Class

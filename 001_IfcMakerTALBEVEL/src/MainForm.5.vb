@@ -226,7 +226,7 @@ Partial Public Class MainForm
         Else
             Dim TmpName() As String
 
-            TmpName = fileName.Split(".")
+            TmpName = System.IO.Path.GetFileName(fileName).Split(".")
             ' Imported .TJ3/.CJ3 files are never overwritten by Save. For example,
             ' "C:\data\wall.TJ3" is offered as "wall.ifm".
             If TmpName(1) = "TJ3" Or TmpName(1) = "CJ3" Then
@@ -648,7 +648,7 @@ outFunction:
                     End If
                 Else
                     Dim TmpName() As String
-                    TmpName = fileName.Split(".")
+                    TmpName = System.IO.Path.GetFileName(fileName).Split(".")
                     ' Imported .TJ3/.CJ3 files and .ifmd files are never overwritten. The user is
                     ' asked for a new .ifm name instead.
                     If TmpName(1) = "ifmd" Or TmpName(1) = "TJ3" Or TmpName(1) = "CJ3" Then
