@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Text.RegularExpressions
 
-' IFC export (issue 8): the model file Create3DModel writes and the converter that turns it
+' IFC export: the model file Create3DModel writes and the converter that turns it
 ' into <base>.ifc. The export menu is disabled in evaluation mode, so the tests call the code
 ' behind it.
 Public Class IfcExportTests

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports OpenTK
 
 ''' <summary>
-''' The 3D view (issue 7) in the main window under Xvfb, showing what its モデル表示 button builds:
+''' The 3D view in the main window under Xvfb, showing what its モデル表示 button builds:
 ''' buffers, camera, layer tree, picking and the navigation rules behind the mouse.
 ''' </summary>
 Public Class ModelViewTests
