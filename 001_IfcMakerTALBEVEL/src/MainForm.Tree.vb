@@ -109,7 +109,7 @@ Partial Public Class MainForm
                 MessageViewFlag = 0
                 SkipFlag = 0
             ElseIf e.Node.Tag = "VIEW" And NetMode >= 0 Then
-                Dim ooo As New AsPltParts
+                Dim Parts As New AsPltParts
                 If ModelViewFlag = 0 And MessageViewFlag = 0 And SkipFlag = 0 Then
                     ControlToData()
                 End If
@@ -151,21 +151,21 @@ Partial Public Class MainForm
                     End If
                     Exit Sub
                 End If
-                Create3DModelOB(ooo)
+                Create3DModelOB(Parts)
 
-                ooo.SetLayerColor()
-                ooo.MakeFace()
-                ooo.CalVolume()
+                Parts.SetLayerColor()
+                Parts.MakeFace()
+                Parts.CalVolume()
                 Panel1.Controls.Clear()
                 Panel1.Controls.Add(ModelView.Panel1)
                 Panel1.Tag = "TabPage1"
-                ModelView.GetPltParts(ooo)
+                ModelView.GetPltParts(Parts)
                 ModelView.ViewInit()
                 ' Marks the panel as a single-block model so the next selection skips the
                 ' read-back.
                 ModelViewFlag = 2
             ElseIf e.Node.Tag = "ALLVIEW" And NetMode >= 0 Then
-                Dim ooo As New AsPltParts
+                Dim Parts As New AsPltParts
                 If ModelViewFlag = 0 And MessageViewFlag = 0 And SkipFlag = 0 Then
                     ControlToData()
                 End If
@@ -198,14 +198,14 @@ Partial Public Class MainForm
                     End If
                     Exit Sub
                 End If
-                Create3DModel(ooo)
-                ooo.SetLayerColor()
-                ooo.MakeFace()
-                ooo.CalVolume()
+                Create3DModel(Parts)
+                Parts.SetLayerColor()
+                Parts.MakeFace()
+                Parts.CalVolume()
                 Panel1.Controls.Clear()
                 Panel1.Controls.Add(ModelView.Panel1)
                 Panel1.Tag = "TabPage1"
-                ModelView.GetPltParts(ooo)
+                ModelView.GetPltParts(Parts)
                 ModelView.ViewInit()
                 ' Marks the panel as a whole-structure model.
                 ModelViewFlag = 1
@@ -302,7 +302,7 @@ Partial Public Class MainForm
             MessageViewFlag = 0
             SkipFlag = 0
         ElseIf e.Node.Tag = "VIEW" And NetMode >= 0 Then
-            Dim ooo As New AsPltParts
+            Dim Parts As New AsPltParts
             If ModelViewFlag = 0 And MessageViewFlag = 0 And SkipFlag = 0 Then
                 ControlToData()
             End If
@@ -344,21 +344,21 @@ Partial Public Class MainForm
                 End If
                 Exit Sub
             End If
-            Create3DModelOB(ooo)
+            Create3DModelOB(Parts)
 
-            ooo.SetLayerColor()
-            ooo.MakeFace()
-            ooo.CalVolume()
+            Parts.SetLayerColor()
+            Parts.MakeFace()
+            Parts.CalVolume()
             Panel1.Controls.Clear()
             Panel1.Controls.Add(ModelView.Panel1)
             Panel1.Tag = "TabPage1"
             ' The parts are handed over before ViewInit sets up the view.
-            ModelView.GetPltParts(ooo)
+            ModelView.GetPltParts(Parts)
             ModelView.ViewInit()
             ' Marks the panel as a single-block model so the next selection skips the read-back.
             ModelViewFlag = 2
         ElseIf e.Node.Tag = "ALLVIEW" And NetMode >= 0 Then
-            Dim ooo As New AsPltParts
+            Dim Parts As New AsPltParts
             If ModelViewFlag = 0 And MessageViewFlag = 0 And SkipFlag = 0 Then
                 ControlToData()
             End If
@@ -388,14 +388,14 @@ Partial Public Class MainForm
                 End If
                 Exit Sub
             End If
-            Create3DModel(ooo)
-            ooo.SetLayerColor()
-            ooo.MakeFace()
-            ooo.CalVolume()
+            Create3DModel(Parts)
+            Parts.SetLayerColor()
+            Parts.MakeFace()
+            Parts.CalVolume()
             Panel1.Controls.Clear()
             Panel1.Controls.Add(ModelView.Panel1)
             Panel1.Tag = "TabPage1"
-            ModelView.GetPltParts(ooo)
+            ModelView.GetPltParts(Parts)
             ModelView.ViewInit()
             ' Marks the panel as a whole-structure model.
             ModelViewFlag = 1
