@@ -15,7 +15,7 @@ Partial Public Class ModelView
 #Region "表示"
     Private Sub DrawVboArray()
         ' MouseState 15 highlights the whole layer of the selected part. LayerNo is 1-based.
-        If MouseState = 15 And SelPartsIdx >= 0 Then
+        If MouseState = AsPltParts.MsState.PickLayer And SelPartsIdx >= 0 Then
             Dim slayeridx As Integer = PltParts.Item(SelPartsIdx).LayerNo - 1
             Dim vst As Integer = Vbo_PolygonLayerStIdx(slayeridx)
             Dim ved As Integer = Vbo_PolygonLayerStIdx(slayeridx) + Vbo_PolygonLayerCount(slayeridx) - 1
@@ -34,7 +34,7 @@ Partial Public Class ModelView
 
         End If
         ' MouseState 11 highlights only the vertices that belong to the selected part.
-        If MouseState = 11 And SelPartsIdx >= 0 Then
+        If MouseState = AsPltParts.MsState.PickVolume And SelPartsIdx >= 0 Then
             For i As Integer = 0 To Vbo_PolygonPntCount - 1
                 Dim pitemIdx As Integer = Vbo_PolygonItemIndex(i)
                 If pitemIdx = SelPartsIdx Then

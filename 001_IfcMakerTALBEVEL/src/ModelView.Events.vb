@@ -48,7 +48,7 @@ Partial Public Class ModelView
         DrawVboArray()
 
         '回転の中心点
-        If MouseState = 0 Then
+        If MouseState = AsPltParts.MsState.RotatingEye Then
             DrawRotationCenterPoint(RotationCenter, 8.0)
         End If
 
@@ -295,7 +295,7 @@ Partial Public Class ModelView
     End Sub
     Private Sub GlControl1_MouseMove(sender As Object, e As MouseEventArgs) Handles GlControl1.MouseMove
 
-        If MouseState = 0 And e.Button = Windows.Forms.MouseButtons.Left Then
+        If MouseState = AsPltParts.MsState.RotatingEye And e.Button = Windows.Forms.MouseButtons.Left Then
             rotateEnd.X = e.X
             rotateEnd.Y = e.Y
 

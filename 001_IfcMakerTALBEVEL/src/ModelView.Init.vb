@@ -44,7 +44,7 @@ Partial Public Class ModelView
     Private ChkListChangeSw As Boolean = False
 
     '-----------------------------------
-    Private MouseState As Integer = -1
+    Private MouseState As Integer = AsPltParts.MsState.None
 
     'lighting
     Public AmbientColor() As Single = {0.3, 0.3, 0.3, 0.0}
@@ -106,7 +106,7 @@ Partial Public Class ModelView
 
         ' Indices from an earlier parts list would point at the wrong or missing parts, so -1
         ' (nothing selected) is forced here.
-        MouseState = -1
+        MouseState = AsPltParts.MsState.None
         SelPartsIdx = -1
         SelPntIdx = -1
         SelPntIdxParts = -1

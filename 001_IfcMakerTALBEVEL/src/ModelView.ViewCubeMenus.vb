@@ -338,7 +338,7 @@ Partial Public Class ModelView
     Private Sub mnuPickParts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPickParts.Click
         ' The tree view and buttons are hidden and the label tells the user what the chosen pick
         ' mode shows.
-        MouseState = 11
+        MouseState = AsPltParts.MsState.PickVolume
         As_TreeView1.Visible = False
         Button1.Visible = False
         Button2.Visible = False
@@ -348,7 +348,7 @@ Partial Public Class ModelView
     End Sub
 
     Private Sub mnuPickPartsPnt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPickPartsPnt.Click
-        MouseState = 12
+        MouseState = AsPltParts.MsState.PickPntElevation
         As_TreeView1.Visible = False
         Button1.Visible = False
         Button2.Visible = False
@@ -358,7 +358,7 @@ Partial Public Class ModelView
     End Sub
 
     Private Sub mnuPickLength_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPickLength.Click
-        MouseState = 13
+        MouseState = AsPltParts.MsState.PickMeasureLength
         As_TreeView1.Visible = False
         Button1.Visible = False
         Button2.Visible = False
@@ -368,7 +368,7 @@ Partial Public Class ModelView
     End Sub
 
     Private Sub mnuPickPartsLy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPickPartsLy.Click
-        MouseState = 15
+        MouseState = AsPltParts.MsState.PickLayer
         As_TreeView1.Visible = False
         Button1.Visible = False
         Button2.Visible = False
