@@ -430,14 +430,14 @@ Partial Public Class CaissonForm
 
         '入力値チェック
         If t_int > 10 Then
-            Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力上限「10」を超えています。", 3)
+            Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力上限「10」を超えています。", MessageBoxImageEX.Err)
             md.ShowDialog()
             md.Dispose()
             As_TextBoxS_nB.Text = Format(g.RowCount, "0")
             Exit Sub
 
         ElseIf t_int < 1 Then
-            Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力下限「1」を超えています。", 3)
+            Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力下限「1」を超えています。", MessageBoxImageEX.Err)
             md.ShowDialog()
             md.Dispose()
             As_TextBoxS_nB.Text = Format(g.RowCount, "0")

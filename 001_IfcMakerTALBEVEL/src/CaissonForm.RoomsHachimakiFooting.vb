@@ -15,13 +15,13 @@ Partial Public Class CaissonForm
             ' Out-of-range counts are rejected and the box is reset to the current row count, so
             ' the text box and the grid stay in step.
             If newRow > 10 Then
-                Dim msgBox As New MessageBoxEX("室数エラー", "法平方向の室数が入力上限「10」を超えています。", 3)
+                Dim msgBox As New MessageBoxEX("室数エラー", "法平方向の室数が入力上限「10」を超えています。", MessageBoxImageEX.Err)
                 msgBox.ShowDialog()
                 msgBox.Dispose()
                 As_TextBoxS_nL.Text = Format(AeC_GRIDS_Ls.RowCount, "0")
                 Exit Sub
             ElseIf newRow < 1 Then
-                Dim msgBox As New MessageBoxEX("室数エラー", "法平方向の室数が入力下限「1」を超えています。", 3)
+                Dim msgBox As New MessageBoxEX("室数エラー", "法平方向の室数が入力下限「1」を超えています。", MessageBoxImageEX.Err)
                 msgBox.ShowDialog()
                 msgBox.Dispose()
                 As_TextBoxS_nL.Text = Format(AeC_GRIDS_Ls.RowCount, "0")

@@ -78,7 +78,7 @@ Partial Public Class MainForm
                     End If
                 Else
                     'ファイル読み込み失敗
-                    Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。", 3)
+                    Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。", MessageBoxImageEX.Err)
                     ' Exit Sub skips the menu, title and baseline updates, so the window keeps
                     ' showing the previous file.
                     Call MessageEX.ShowDialog()
@@ -186,7 +186,7 @@ Partial Public Class MainForm
 
                 Else
                     'ファイル読み込み失敗
-                    Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。", 3)
+                    Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。", MessageBoxImageEX.Err)
                     Call MessageEX.ShowDialog()
                     MessageEX.Dispose()
                     Exit Sub
@@ -368,7 +368,7 @@ outFunction:
                 End If
 
             ElseIf readTALBEVEL(TempFile, TempData) = False Then
-                Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。" + Environment.NewLine + "ファイルが存在しているか確認してください。", 3)
+                Dim MessageEX As New MessageBoxEX("ファイルエラー", "ファイルを読み込むことができませんでした。" + Environment.NewLine + "ファイルが存在しているか確認してください。", MessageBoxImageEX.Err)
                 Call MessageEX.ShowDialog()
                 MessageEX.Dispose()
 
@@ -628,7 +628,7 @@ outFunction:
                     "データが更新されています。保存しますか。", 0, 1)
             messageEx.ShowDialog()
             ' A result of 0 means save, 1 means discard and go on, and anything else cancels.
-            If messageEx.result = 0 Then
+            If messageEx.result = ufcYNC.YES Then
                 If fileName = "" Then
                     SaveFileDialog1.FileName = "ifcmakerdata.ifm"
                     ' With no current file, the dialog opens without a preset folder instead of
@@ -673,7 +673,7 @@ outFunction:
                 ' baseline in place.
                 writeXML(appPath & "\IFCMAKER.ORG", TALBEVELData)
 
-            ElseIf messageEx.result = 1 Then
+            ElseIf messageEx.result = ufcYNC.NO Then
 
             Else
                 Return False

@@ -336,7 +336,7 @@ Partial Public Class MainForm
             ControlToData()
         End If
         If EmptyNameFlag = 1 Then
-            Dim mb As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+            Dim mb As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
             mb.ShowDialog()
             ' The flag is cleared here because ControlToData is skipped while a view flag is set.
             ' A stale 1 would otherwise block every later click.

@@ -30,7 +30,7 @@ Partial Public Class MainForm
                 End If
                 ' On an empty name, the current page stays in place and nothing else changes.
                 If EmptyNameFlag = 1 Then
-                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                     mbx.ShowDialog()
                     EmptyNameFlag = 0
                     Exit Sub
@@ -114,7 +114,7 @@ Partial Public Class MainForm
                     ControlToData()
                 End If
                 If EmptyNameFlag = 1 Then
-                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                     mbx.ShowDialog()
                     EmptyNameFlag = 0
                     Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class MainForm
                     ControlToData()
                 End If
                 If EmptyNameFlag = 1 Then
-                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                    Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                     mbx.ShowDialog()
                     EmptyNameFlag = 0
                     Exit Sub
@@ -227,7 +227,7 @@ Partial Public Class MainForm
                 ControlToData()
             End If
             If EmptyNameFlag = 1 Then
-                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                 mbx.ShowDialog()
                 EmptyNameFlag = 0
                 Exit Sub
@@ -307,7 +307,7 @@ Partial Public Class MainForm
                 ControlToData()
             End If
             If EmptyNameFlag = 1 Then
-                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                 mbx.ShowDialog()
                 EmptyNameFlag = 0
                 Exit Sub
@@ -363,7 +363,7 @@ Partial Public Class MainForm
                 ControlToData()
             End If
             If EmptyNameFlag = 1 Then
-                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", 3)
+                Dim mbx As New MessageBoxEX("名称エラー", "名称が入力されていません。", MessageBoxImageEX.Err)
                 mbx.ShowDialog()
                 EmptyNameFlag = 0
                 Exit Sub
