@@ -91,8 +91,8 @@ Module CalTool3D
         ' Each point sits angle/segmentNum further round and keeps the start's distance from the
         ' center. A segmentNum of 0 skips the loop and returns only endPos.
         For m_segment As Integer = 0 To segmentNum - 1                   '円弧の分割数より座標を算出
-            Dim matrix_View As OpenTK.Quaterniond = OpenTK.Quaterniond.FromAxisAngle(aVec, angle / segmentNum * m_segment)
-            Dim tran As OpenTK.Vector3d = OpenTK.Vector3d.Transform(stPos - centerPos, matrix_View)
+            Dim rotation As OpenTK.Quaterniond = OpenTK.Quaterniond.FromAxisAngle(aVec, angle / segmentNum * m_segment)
+            Dim tran As OpenTK.Vector3d = OpenTK.Vector3d.Transform(stPos - centerPos, rotation)
             tran = OpenTK.Vector3d.Add(tran, centerPos)
             CreateOrbitPoints.Add(tran)
         Next

@@ -446,10 +446,7 @@ Public Class ColorSettingForm
     Private Sub AeC_GRID_B_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles AeC_GRID_B.CellValueChanged
     End Sub
 
-    ''' <summary>
-    ''' Handles both grids despite the name.
-    ''' </summary>
-    Private Sub AeC_GRID_B_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles AeC_GRID_B.CellEndEdit, AeC_GRID_NU.CellEndEdit
+    Private Sub AeC_GRID_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles AeC_GRID_B.CellEndEdit, AeC_GRID_NU.CellEndEdit
         Dim DMR As Integer = 0
         Dim DMG As Integer = 0
         Dim DMB As Integer = 0

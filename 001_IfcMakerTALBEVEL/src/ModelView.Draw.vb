@@ -122,9 +122,9 @@ Partial Public Class ModelView
                                         ByVal PickP0 As Vector3d,
                                         ByVal nLine As Integer)
 
-        Dim menuWindowBrush As New System.Windows.Media.SolidColorBrush _
+        Dim textBrush As New System.Windows.Media.SolidColorBrush _
         (New System.Windows.Media.Color() With {.R = 0, .G = 0, .B = 255, .A = 255}) '文字色
-        Dim formattedText As System.Windows.Media.FormattedText = New System.Windows.Media.FormattedText(DrawText, System.Globalization.CultureInfo.GetCultureInfo("en-us"), System.Windows.FlowDirection.LeftToRight, New System.Windows.Media.Typeface("ＭＳ ゴシック"), DrawTextSize, menuWindowBrush)
+        Dim formattedText As System.Windows.Media.FormattedText = New System.Windows.Media.FormattedText(DrawText, System.Globalization.CultureInfo.GetCultureInfo("en-us"), System.Windows.FlowDirection.LeftToRight, New System.Windows.Media.Typeface("ＭＳ ゴシック"), DrawTextSize, textBrush)
 
         Dim backwcolor As New System.Windows.Media.SolidColorBrush _
         (New System.Windows.Media.Color() With {.R = 255, .G = 255, .B = 255, .A = 255}) '背景色

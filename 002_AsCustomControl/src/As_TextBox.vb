@@ -40,7 +40,7 @@ Public Class As_TextBox
         Me.Font = New Font("ＭＳ ゴシック", 11.25)
     End Sub
 
-    Private Sub CustomControl2_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
+    Private Sub As_TextBox_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
         ' Only the first click after entering selects all; later clicks get the default caret
         ' handling.
         If Select_Mode Then
@@ -51,7 +51,7 @@ Public Class As_TextBox
 
     End Sub
 
-    Private Sub CustomControl2_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
+    Private Sub As_TextBox_LostFocus(sender As Object, e As EventArgs) Handles Me.LostFocus
         Dim Value2 As Double
 
         ' Val reads the leading number and gives 0 for non-numeric text. For example, with Keta 2,
@@ -84,7 +84,7 @@ Public Class As_TextBox
         Select_Mode = False
     End Sub
 
-    Private Sub CustomControl2_Leave(sender As Object, e As EventArgs) Handles Me.Leave
+    Private Sub As_TextBox_Leave(sender As Object, e As EventArgs) Handles Me.Leave
         Dim Value2 As Double
 
         ' Same formatting as on LostFocus, so either event leaves the value formatted.
@@ -116,11 +116,11 @@ Public Class As_TextBox
         Select_Mode = False
     End Sub
 
-    Private Sub CustomControl2_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
+    Private Sub As_TextBox_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
 
     End Sub
 
-    Private Sub CustomControl2_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter
+    Private Sub As_TextBox_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter
 
     End Sub
 End Class
