@@ -132,10 +132,7 @@ Module CalTool
                        ByVal xb As Double, ByVal yb As Double,
                        ByVal xc As Double, ByVal yc As Double,
                        ByVal xd As Double, ByVal yd As Double) As Double
-        Dim SK As Double
-        SK = (xb - xa) * (xd - xc) + (yb - ya) * (yd - yc)
-
-        Return SK
+        Return (xb - xa) * (xd - xc) + (yb - ya) * (yd - yc)
     End Function
 
     ''' <summary>
@@ -146,10 +143,7 @@ Module CalTool
                    ByVal xb As Double, ByVal yb As Double,
                    ByVal xc As Double, ByVal yc As Double,
                    ByVal xd As Double, ByVal yd As Double) As Double
-        Dim GK As Double
-        GK = (xb - xa) * (yd - yc) - (yb - ya) * (xd - xc)
-
-        Return GK
+        Return (xb - xa) * (yd - yc) - (yb - ya) * (xd - xc)
     End Function
 
 

@@ -89,10 +89,9 @@ Partial Public Class MainForm
                 Call DispBlockMenu()
                 Call DispModelViewMenu()
                 'タイトル・タイトルバー表示
-                Dim strMsg As String = fileName
                 ' The title shows only the last path segment. For example, "C:\data\wall.ifm"
                 ' gives "wall.ifm".
-                Dim strArray() As String = strMsg.Split("\"c)
+                Dim strArray() As String = fileName.Split("\"c)
                 Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
 
                 ' Refreshes the IFCMAKER.ORG baseline so that DataUpdateCheck compares later edits
@@ -195,8 +194,7 @@ Partial Public Class MainForm
                 Call DispBlockMenu()
                 Call DispModelViewMenu()
                 'タイトル・タイトルバー表示
-                Dim strMsg As String = fileName
-                Dim strArray() As String = strMsg.Split("\"c)
+                Dim strArray() As String = fileName.Split("\"c)
                 Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
 
                 writeXML(appPath & "\IFCMAKER.ORG", TALBEVELData)
@@ -250,8 +248,7 @@ Partial Public Class MainForm
         End If
 
         'タイトル・タイトルバー表示
-        Dim strMsg As String = fileName
-        Dim strArray() As String = strMsg.Split("\"c)
+        Dim strArray() As String = fileName.Split("\"c)
         Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
         ' The saved data becomes the new baseline, so the next DataUpdateCheck does not ask about
         ' changes that are already saved.
@@ -289,8 +286,7 @@ outFunction:
             Call UpdateFileMenu(fileName)
 
             'タイトル・タイトルバー表示
-            Dim strMsg As String = fileName
-            Dim strArray() As String = strMsg.Split("\"c)
+            Dim strArray() As String = fileName.Split("\"c)
             Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
             writeXML(appPath & "\IFCMAKER.ORG", TALBEVELData)
         End If
@@ -471,8 +467,7 @@ outFunction:
             Call DispBlockMenu()
             Call DispModelViewMenu()
 
-            Dim strMsg As String = fileName
-            Dim strArray() As String = strMsg.Split("\"c)
+            Dim strArray() As String = fileName.Split("\"c)
             Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
             writeXML(appPath & "\IFCMAKER.ORG", TALBEVELData)
         End If
@@ -639,8 +634,7 @@ outFunction:
                     If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         writeXML(SaveFileDialog1.FileName, TALBEVELData)
                         fileName = SaveFileDialog1.FileName
-                        Dim strMsg As String = fileName
-                        Dim strArray() As String = strMsg.Split("\"c)
+                        Dim strArray() As String = fileName.Split("\"c)
                         Me.Text = "IfcMaker(重力式) - " & strArray(strArray.Count - 1)
                         Call UpdateFileMenu(fileName)
                     Else

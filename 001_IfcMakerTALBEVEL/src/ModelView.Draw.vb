@@ -181,8 +181,7 @@ Partial Public Class ModelView
         GlControl1.MakeCurrent()                    ' ADD
 
         GL.Enable(EnableCap.Texture2D)
-        Dim mId As Integer = TextureID
-        GL.BindTexture(TextureTarget.Texture2D, mId)
+        GL.BindTexture(TextureTarget.Texture2D, TextureID)
 
         ' The texture is re-specified on every call with the size of this text. TextureID must
         ' already name a texture. The Rgb internal format keeps no alpha, so the white box is
