@@ -11,7 +11,6 @@ Public Class LBlockM
     Public LType As Integer '0:逆L型 1:正L型 2:T型 3:T型フーチングのみ，底版なし 4:L型橋台用
     ''' <summary> 前壁の幅の数（T型形成用）</summary>
     Public nF As Integer '前壁の数
-    ''' <summary> 25.09.18追加 </summary>
     Public B As Double '全幅
     Public L As Double '全長
     Public H As Double '全高

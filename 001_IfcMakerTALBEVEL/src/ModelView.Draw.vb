@@ -178,7 +178,7 @@ Partial Public Class ModelView
         BackgroundRenderTargetBmp.CopyPixels(sourceArea, buffer, stride, 0)
         '-------------------------------------------------------------------
         '       Upload the data as an OpenGL texture..
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
 
         GL.Enable(EnableCap.Texture2D)
         GL.BindTexture(TextureTarget.Texture2D, TextureID)
@@ -303,7 +303,7 @@ Partial Public Class ModelView
     End Sub
     Private Sub DrawRotationCenterPoint(ByVal gp As Vector3d, ByVal sz As Double)
 
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
 
 
         Dim modelMatrix() As Double = New Double(15) {}
@@ -388,7 +388,7 @@ Partial Public Class ModelView
 
 #Region "PAN回転"
     Private Sub OpenTK_PanLeft(ByVal distance As Double)
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
         'カメラ面に平行移動
         Dim modelMatrix() As Double = New Double(15) {}
         GL.GetDouble(GetPName.ModelviewMatrix, modelMatrix)
@@ -406,7 +406,7 @@ Partial Public Class ModelView
     End Sub
 
     Private Sub OpenTK_PanUp(ByVal distance As Double)
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
 
         Dim modelMatrix() As Double = New Double(15) {}
         GL.GetDouble(GetPName.ModelviewMatrix, modelMatrix)
@@ -424,7 +424,7 @@ Partial Public Class ModelView
 
     ' delta = 画面上移動量
     Private Sub OpenTK_Pan(ByVal delta As Vector2)
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
 
         Dim cpv As Vector3d             ' Camera->Target方向ベクトル
         Dim len As Double
@@ -472,7 +472,7 @@ Partial Public Class ModelView
 
 
     Private Sub OpenTK_updateProjectionMatrix()
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
 
         '平行投影の場合の描画範囲はcameraPosとtargetPosによって定まる
         Dim cameraDistance As Vector3d = cameraPos - targetPos  'Camera->Target方向ベクトル
@@ -491,7 +491,7 @@ Partial Public Class ModelView
     End Sub
 
     Private Sub OpenTK_updateLightPosition()
-        GlControl1.MakeCurrent()                    ' ADD
+        GlControl1.MakeCurrent()
         Dim altstart As Double  ' Altitude start
         Dim evlstart As Double  ' EleVation start
         Dim dviw As Vector3d    ' cameraposとTargetとの差ベクトル
@@ -603,7 +603,7 @@ Partial Public Class ModelView
             winp(2) = (in0(6) + 1) / 2.0
             ' The y value is turned to count from the top of the viewport, so it matches the
             ' Ortho(0, W, H, 0) screen space used for labels.
-            winp(1) = viewport(3) - winp(1)     'add
+            winp(1) = viewport(3) - winp(1)
 
             r = 1
         End If

@@ -40,11 +40,10 @@ Public Class AEC_GRID
     ''' Held as Object and read through a late-bound Text property.
     ''' </summary>
     Private HelpLabel                 As Object = Nothing
-    'ＡＥ３０－０３に追加
 
     Private Gyo_CFlg As Boolean = False         ' 行統括チェックフラグ追加
     Private Gyo_Nmax As Integer = 0         ' 行統括チェック個数フラグ追加
-    Private SelectCellColor_Flg As Boolean = False  ' 選択時の色をそのままにするかのフラグ'【Ａ０２】
+    Private SelectCellColor_Flg As Boolean = False  ' 選択時の色をそのままにするかのフラグ
 
     Private Cell_EditFlg As Boolean = True
     Private Cell_Col_Flg As Boolean = True
@@ -228,7 +227,6 @@ Public Class AEC_GRID
             Return EnterFlg
         End Get
     End Property
-    '' ＡＥ３０－３の追加機能
     Public Property [AEC_Gyo_CFlg]() As Boolean
         Set(value As Boolean)
             Gyo_CFlg = value
@@ -246,7 +244,6 @@ Public Class AEC_GRID
         End Get
     End Property
 
-    '【Ａ０２】ここから
     ' SelectCellColor_Flg
     Public Property [AEC_SelectCellColor_Flg]() As Boolean
         Set(value As Boolean)
@@ -256,7 +253,6 @@ Public Class AEC_GRID
             Return SelectCellColor_Flg
         End Get
     End Property
-    '【Ａ０２】ここまで
     Public Property [AEC_Cell_EditFlg]() As Boolean
         Set(value As Boolean)
             Cell_EditFlg = value
@@ -347,7 +343,6 @@ Public Class AEC_GRID
         End Get
     End Property
     Public Property [AEC_ReadOnly_Skip_Flg]() As Boolean
-        '【Ａ０５】
         Set(value As Boolean)
             ReadOnly_Skip_Flg = value
         End Set
@@ -465,7 +460,6 @@ Public Class AEC_GRID
                 mCBC.FlatStyle = FlatStyle.System
         End Select
     End Sub
-    '【Ａ０４】
     Public Sub Set_GridofCol_ComboBox(ByVal ColIndex As Integer, ByVal Moji As String)
         ' Replaces column ColIndex with a combo column whose items are Moji split on "|", e.g.
         ' "A|B|C" gives three items. The old column and its cell values are discarded, and the
@@ -512,7 +506,6 @@ Public Class AEC_GRID
 
     End Sub
 
-    '【Ａ０３】
     Public Sub Set_GridofCol_DisabledComboBox(ByVal ColIndex As Integer, ByVal Moji As String)
         ' Works as Set_GridofCol_ComboBox, except that the cells can be drawn disabled through
         ' Set_DisabledComboBoxEnabled.
@@ -683,7 +676,6 @@ Public Class AEC_GRID
     ''' last row back to row 0. Other keys go to the base handler.
     ''' </summary>
     Public Overloads Function ProcessRightKey(ByVal keyData As Keys) As Boolean
-        '【Ａ０５】 制御用変数の追加　ReadOnly_Skip_Flg
         If (keyData And Keys.KeyCode) = Keys.Enter Then
 
             ' Commits the edit first, so CellEndEdit formats the value before the current cell
@@ -707,7 +699,7 @@ Public Class AEC_GRID
                 ' With the skip flag on, read-only and hidden cells are passed over; otherwise
                 ' only hidden columns are.
                 If ReadOnly_Skip_Flg Then
-                    '【Ａ０５】 Enterでフォーカス移動する時に
+                    'Enterでフォーカス移動する時に
                     If EnterFlg Then
                         ' Below row 0, a cell not styled as locked becomes read-only while the row
                         ' above has no text in any non-button, non-check-box cell, so entry must
@@ -730,17 +722,16 @@ Public Class AEC_GRID
                                 If READ_ONLY_CHK = 0 Then
                                     Rows(iRow).Cells(iCol).ReadOnly = True
                                 Else
-                                    '【Ａ０５】 AEC_READONLYフラグを追加しDesignerで設定（Cell_ReadOnly）
+                                    'AEC_READONLYフラグを追加しDesignerで設定（Cell_ReadOnly）
                                     Rows(iRow).Cells(iCol).ReadOnly = Cell_ReadOnly(iCol, iRow)
                                 End If
                             End If
-                            '【Ａ０５】 1行目の場合だけ上記以外
+                            '1行目の場合だけ上記以外
                         Else
                             Rows(iRow).Cells(iCol).ReadOnly = Cell_ReadOnly(iCol, iRow)
                         End If
 
                     End If
-                    '【Ａ０５】
                     If Rows(iRow).Cells(iCol).ReadOnly = False And Columns(iCol).Visible = True Then
                         Exit Do
                     End If
@@ -806,7 +797,7 @@ Public Class AEC_GRID
             ' that does not open a combo. Later, entering a combo cell sends F2 to start editing,
             ' unless the row above is empty; in that case the flag is left as it is.
             If TypeOf (Columns(e.ColumnIndex)) Is DataGridViewComboBoxColumn Then
-                '【ＳＮN】 Ａ０２　コンボボックスで行追加時に最初の入力時まではプルダウンを表示しない
+                'コンボボックスで行追加時に最初の入力時まではプルダウンを表示しない
                 'combo Box 対応
 
                 '　前行にデータが存在するか判定
@@ -871,7 +862,7 @@ EXIT_CmbFocus:
             iCol = CurrentCell.ColumnIndex   'フォーカスを持っているセルの列
             If iRow <> 0 Then
                 If Rows(iRow).Cells(iCol).Style.BackColor <> NotEdit_BkColor And Rows(iRow).Cells(iCol).Style.ForeColor <> NotEdit_FrColor Then
-                    '【Ａ０５】 Enterでフォーカス移動する時に
+                    'Enterでフォーカス移動する時に
                     Dim READ_ONLY_CHK As Integer
                     READ_ONLY_CHK = 0
                     If ReadOnly_Skip_Flg = False Then
@@ -885,7 +876,6 @@ EXIT_CmbFocus:
                             Rows(iRow).Cells(iCol).ReadOnly = True
                         Else
                             Rows(iRow).Cells(iCol).ReadOnly = False
-                            '【Ａ０５】
                         End If
                     Else
                         READ_ONLY_CHK = 0
@@ -1256,9 +1246,7 @@ EXIT_CmbFocus:
                     ' cell unlocks. A cell whose real value is "--" is therefore cleared on unlock
                     ' too.
                     If TypeOf (Columns(iCol)) Is DataGridViewTextBoxColumn Then
-                        '↓2020/9/2
                         If Txt_Enb_Change = 0 Then Rows(vRow).Cells(iCol).Value = "--"
-                        '↑2020/9/2
                     ElseIf TypeOf (Columns(iCol)) Is DataGridViewComboBoxColumn Then
                         Set_DisabledComboBoxEnabled(vRow, iCol, False)
 
@@ -1278,67 +1266,55 @@ EXIT_CmbFocus:
                     If TypeOf (Columns(iCol)) Is DataGridViewCheckBoxColumn Then
                         If Rows(vRow).Cells(iCol).Value = True Then
                             Rows(vRow).Cells(iCol).Style.BackColor = ChkBkOn_BkColor
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = ChkBkOn_BkColor
                             End If
-                            '【Ａ０２】ここまで
 
                         Else
                             Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Columns(iCol).DefaultCellStyle.BackColor
                             End If
-                            '【Ａ０２】ここまで
                         End If
                     ElseIf TypeOf (Columns(iCol)) Is DataGridViewImageColumn Then
                         If ImgValue(vRow, iCol) Then
                             Rows(vRow).Cells(iCol).Value = Img_Val_True(iCol)
                             Rows(vRow).Cells(iCol).Style.BackColor = ChkBkOn_BkColor
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = ChkBkOn_BkColor
                             End If
-                            '【Ａ０２】ここまで
                         Else
                             Rows(vRow).Cells(iCol).Value = Img_Val_False(iCol)
                             Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
 
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Default_BkColor
 
                             End If
-                            '【Ａ０２】ここまで
                         End If
                     ElseIf TypeOf (Columns(iCol)) Is DataGridViewComboBoxColumn Then
                         Set_DisabledComboBoxEnabled(vRow, iCol, True)
                     Else
                         Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
-                        '【Ａ０２】ここから
                         If SelectCellColor_Flg = False Then
                             Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                         Else
                             Rows(vRow).Cells(iCol).Style.SelectionBackColor = Columns(iCol).DefaultCellStyle.BackColor
                         End If
-                        '【Ａ０２】ここまで
                     End If
-                    '↓2020/9/2
                     If TypeOf (Columns(iCol)) Is DataGridViewTextBoxColumn Then
                         If Txt_Enb_Change = 0 Then
                             If Rows(vRow).Cells(iCol).Value = "--" Then Rows(vRow).Cells(iCol).Value = ""
                         End If
                     End If
-                    '↑2020/9/2
                 End If
             Next
             Set_CellEditData_ChkBox(vRow)
@@ -1421,42 +1397,34 @@ EXIT_CmbFocus:
                         If TypeOf (Columns(iCol)) Is DataGridViewCheckBoxColumn Then
                             If Rows(vRow).Cells(iCol).Value = True Then
                                 Rows(vRow).Cells(iCol).Style.BackColor = ChkBkOn_BkColor
-                                '【Ａ０２】ここから
                                 If SelectCellColor_Flg = False Then
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                                 Else
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = ChkBkOn_BkColor
                                 End If
-                                '【Ａ０２】ここまで
 
                             Else
                                 Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
-                                '【Ａ０２】ここから
                                 If SelectCellColor_Flg = False Then
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                                 Else
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Columns(iCol).DefaultCellStyle.BackColor
                                 End If
-                                '【Ａ０２】ここまで
 
                             End If
                         Else
                             Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Columns(iCol).DefaultCellStyle.BackColor
                             End If
-                            '【Ａ０２】ここまで
                         End If
-                        '↓2020/9/2
                         If TypeOf (Columns(iCol)) Is DataGridViewTextBoxColumn Then
                             If Txt_Enb_Change = 0 Then
                                 If Rows(vRow).Cells(iCol).Value = "--" Then Rows(vRow).Cells(iCol).Value = ""
                             End If
                         End If
-                        '↑2020/9/2
                     End If
                 End If
             Next
@@ -1472,9 +1440,7 @@ EXIT_CmbFocus:
                         Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                         Rows(vRow).Cells(iCol).Style.SelectionForeColor = Selected_FrColor
                         If TypeOf (Columns(iCol)) Is DataGridViewTextBoxColumn Then
-                            '↓2020/9/2
                             If Txt_Enb_Change = 0 Then Rows(vRow).Cells(iCol).Value = "--"
-                            '↑2020/9/2
                         ElseIf TypeOf (Columns(iCol)) Is DataGridViewComboBoxColumn Then
 
                         ElseIf TypeOf (Columns(iCol)) Is DataGridViewCheckBoxColumn Then
@@ -1553,37 +1519,31 @@ EXIT_CmbFocus:
                         If TypeOf (Columns(iCol)) Is DataGridViewCheckBoxColumn Then
                             If ImgValue(vRow, iCol) Then
                                 Rows(vRow).Cells(iCol).Style.BackColor = ChkBkOn_BkColor
-                                '【Ａ０２】ここから
                                 If SelectCellColor_Flg = False Then
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                                 Else
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = ChkBkOn_BkColor
                                 End If
-                                '【Ａ０２】ここまで
 
                             Else
 
 
                                 Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
 
-                                '【Ａ０２】ここから
                                 If SelectCellColor_Flg = False Then
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                                 Else
                                     Rows(vRow).Cells(iCol).Style.SelectionBackColor = Default_BkColor
                                 End If
-                                '【Ａ０２】ここまで
                             End If
                         Else
                             Rows(vRow).Cells(iCol).Style.BackColor = Columns(iCol).DefaultCellStyle.BackColor
 
-                            '【Ａ０２】ここから
                             If SelectCellColor_Flg = False Then
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Selected_BkColor
                             Else
                                 Rows(vRow).Cells(iCol).Style.SelectionBackColor = Default_BkColor
                             End If
-                            '【Ａ０２】ここまで
                         End If
                     End If
                 End If
@@ -2063,7 +2023,6 @@ EXIT_CmbFocus:
         Set_LineNo()
 
     End Sub
-    '【Ａ０１】
     Public Sub Set_CellColorSelected(ByVal ForeColor As Color, ByVal BackColor As Color)
         ' Updates both the default style and the colors later written into per-cell styles. Cells
         ' already styled keep the old colors until their row is recomputed.
