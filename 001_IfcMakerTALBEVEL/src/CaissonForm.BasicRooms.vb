@@ -423,20 +423,20 @@ Partial Public Class CaissonForm
 
         Dim g As As_CustomControl.AEC_GRID = AeC_GRIDS_Bs
 
-        ' Integer.Parse throws on empty or non-integer text. tx_int is the row count before this
+        ' Integer.Parse throws on empty or non-integer text. oldRow is the row count before this
         ' edit.
-        Dim t_int As Integer = Integer.Parse(As_TextBoxS_nB.Text)
-        Dim tx_int As Integer = g.RowCount
+        Dim newRow As Integer = Integer.Parse(As_TextBoxS_nB.Text)
+        Dim oldRow As Integer = g.RowCount
 
         '入力値チェック
-        If t_int > 10 Then
+        If newRow > 10 Then
             Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力上限「10」を超えています。", MessageBoxImageEX.Err)
             md.ShowDialog()
             md.Dispose()
             As_TextBoxS_nB.Text = Format(g.RowCount, "0")
             Exit Sub
 
-        ElseIf t_int < 1 Then
+        ElseIf newRow < 1 Then
             Dim md As New MessageBoxEX("室数エラー", "法直方向の室数が入力下限「1」を超えています。", MessageBoxImageEX.Err)
             md.ShowDialog()
             md.Dispose()
@@ -448,25 +448,25 @@ Partial Public Class CaissonForm
         ' DataToControl_CS.
         Call UpdateBEW(CC)    '初期法線直角方向幅の値更新
 
-        If t_int <> tx_int Then         '数値に変更がある
-            If t_int > tx_int Then
+        If newRow <> oldRow Then         '数値に変更がある
+            If newRow > oldRow Then
                 '値が大きくなった
-                g.AEC_RowCount = t_int
-                g.RowCount = t_int
+                g.AEC_RowCount = newRow
+                g.RowCount = newRow
 
                 ' Only the added rows are initialised, starting at 0.000. For example, going from
                 ' 3 to 5 rooms adds rows D and E.
-                For i As Integer = tx_int To t_int - 1
+                For i As Integer = oldRow To newRow - 1
                     g.Rows(i).Height = 20
                     g.Rows(i).HeaderCell.Value = CStr(Chr(65 + i))
                     g.Item(0, i).Value = Format(0, "0.000")
                 Next
 
                 Call DistributeWidth(0)      '法線直交方向幅の均等分割
-            ElseIf t_int < tx_int Then
+            ElseIf newRow < oldRow Then
                 '値が小さくなった
-                g.AEC_RowCount = t_int
-                g.RowCount = t_int
+                g.AEC_RowCount = newRow
+                g.RowCount = newRow
 
                 Call DistributeWidth(0)      '法線直交方向幅の均等分割
             End If

@@ -840,7 +840,7 @@ Partial Public Class CaissonM
                 Dim wSL As Double
                 Dim wTw As Double
                 Dim y2 As Double
-                Dim x2 As Double
+                Dim y3 As Double
 
                 wTw = Me.Kl
                 ' Partitions stop HmKL below the top, spanning PlaceP.Z + Bp to PlaceP.Z + H −
@@ -862,7 +862,7 @@ Partial Public Class CaissonM
 
                         wSL = Me.Ls(p)
                         SaveVec.Y = sy
-                        x2 = SaveVec.Y
+                        y3 = SaveVec.Y
 
                         ' Plain pieces go only where Kb partitions cross. The span before the
                         ' first Y cell belongs to the right wall.
@@ -878,7 +878,7 @@ Partial Public Class CaissonM
                             Sw2.Pnt(1).Z = Sw2.Pnt(0).Z
 
                             Sw2.Pnt(2).X = Sw2.Pnt(1).X
-                            Sw2.Pnt(2).Y = x2
+                            Sw2.Pnt(2).Y = y3
                             Sw2.Pnt(2).Z = Sw2.Pnt(0).Z
 
                             Sw2.Pnt(3).X = Sw2.Pnt(0).X
@@ -899,7 +899,7 @@ Partial Public Class CaissonM
                         ' same opening list for a given Y cell.
                         Me.Make_SlitWall(SaveVec, wTw, wSL, wHw, 0, Me.SlitKl(p), SaveVec, Plt, SaveLayerNo)
                         sy = sy + Me.Ls(p) + Me.Kb
-                        y2 = x2 + wSL
+                        y2 = y3 + wSL
                     Next
                     sx = sx + Me.Bs(i) + Me.Kl
                 Next

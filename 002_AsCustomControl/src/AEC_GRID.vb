@@ -510,7 +510,7 @@ Public Class AEC_GRID
         ' Works as Set_GridofCol_ComboBox, except that the cells can be drawn disabled through
         ' Set_DisabledComboBoxEnabled.
         Dim DSbc = New BindingSource
-        Dim DC2 = New DataGridViewDisavleComboBoxColumn
+        Dim DC2 = New DataGridViewDisableComboBoxColumn
         DC2.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox
         '☆DataGridViewのコンボボックスのデフォルト値未選択の実装方法
         DC2.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
@@ -2033,7 +2033,7 @@ EXIT_CmbFocus:
 
 
     End Sub
-    Public Sub Set_CellColorDefalt(ByVal ForeColor As Color, ByVal BackColor As Color)
+    Public Sub Set_CellColorDefault(ByVal ForeColor As Color, ByVal BackColor As Color)
         DefaultCellStyle.ForeColor = ForeColor
         DefaultCellStyle.BackColor = BackColor
         Default_FrColor = ForeColor
@@ -2232,7 +2232,7 @@ EXIT_CmbValClk:
         End Sub
     End Class
 
-    Public Class DataGridViewDisavleComboBoxColumn
+    Public Class DataGridViewDisableComboBoxColumn
         Inherits DataGridViewComboBoxColumn
         Public Sub New()
             MyBase.New()
