@@ -74,9 +74,9 @@ Partial Public Class CaissonForm
         C.CK.Hn = Double.Parse(As_TextBoxK_Hn.Text)
         ' Components are 0–255 because they come from a Color. FromArgb on load throws if stored
         ' values fall outside that range.
-        C.clR = Convert.ToInt32(PictureBoxK_Clr.BackColor.R)
-        C.clG = Convert.ToInt32(PictureBoxK_Clr.BackColor.G)
-        C.clB = Convert.ToInt32(PictureBoxK_Clr.BackColor.B)
+        C.clR = PictureBoxK_Clr.BackColor.R
+        C.clG = PictureBoxK_Clr.BackColor.G
+        C.clB = PictureBoxK_Clr.BackColor.B
         ' Unchecked means opaque (1.0) and checked means semi-transparent (0.5). The alpha comes
         ' from the checkbox, not from the picture box colour.
         If CheckBoxK_A.Checked = False Then

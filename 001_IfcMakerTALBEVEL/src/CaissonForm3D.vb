@@ -214,9 +214,9 @@ Partial Public Class CaissonForm
                     If j = 0 Then
                         C.N.NZ(i).Name = .Item(j, i).Value
                     ElseIf j = .ColumnCount - 3 Then '色
-                        C.N.NZ(i).R = Convert.ToInt32(.Item(j, i).Style.BackColor.R)
-                        C.N.NZ(i).G = Convert.ToInt32(.Item(j, i).Style.BackColor.G)
-                        C.N.NZ(i).B = Convert.ToInt32(.Item(j, i).Style.BackColor.B)
+                        C.N.NZ(i).R = .Item(j, i).Style.BackColor.R
+                        C.N.NZ(i).G = .Item(j, i).Style.BackColor.G
+                        C.N.NZ(i).B = .Item(j, i).Style.BackColor.B
                     ElseIf j = .ColumnCount - 2 Then
                         'updata中
                     ElseIf j = .ColumnCount - 1 Then

@@ -533,10 +533,10 @@ outFunction:
 
         'レジストリ内の最近開いたファイル名一覧は、一行ずつ繰り下げる
         For i = npos - 1 To 1 Step -1
-            KeyName = "RecentFile" & CStr(i)
+            KeyName = "RecentFile" & i
             stmp = GetSetting("IfcMaker_TALBEVEL", "Recent Files", KeyName, "")
             If stmp <> "" Then
-                KeyName = "RecentFile" & CStr(i + 1)
+                KeyName = "RecentFile" & (i + 1)
                 SaveSetting("IfcMaker_TALBEVEL", "Recent Files", KeyName, stmp)
             End If
         Next
