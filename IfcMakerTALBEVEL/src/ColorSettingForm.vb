@@ -315,17 +315,13 @@ Public Class ColorSettingForm
         Dim i As Integer
         Dim j As Integer
         Dim wt As Double
-        For i = 0 To Me.AeC_GRID_B.RowCount - 1
-            If Not Double.TryParse(Convert.ToString(Me.AeC_GRID_B.Item(1, i).Value), wt) Then
-                Me.AeC_GRID_B.CurrentCell = Me.AeC_GRID_B.Item(1, i)
-                Exit Sub
-            End If
-        Next
-        For i = 0 To Me.AeC_GRID_NU.RowCount - 1
-            If Not Double.TryParse(Convert.ToString(Me.AeC_GRID_NU.Item(1, i).Value), wt) Then
-                Me.AeC_GRID_NU.CurrentCell = Me.AeC_GRID_NU.Item(1, i)
-                Exit Sub
-            End If
+        For Each grid As As_CustomControl.AEC_GRID In {Me.AeC_GRID_B, Me.AeC_GRID_NU}
+            For i = 0 To grid.RowCount - 1
+                If Not Double.TryParse(Convert.ToString(grid.Item(1, i).Value), wt) Then
+                    grid.CurrentCell = grid.Item(1, i)
+                    Exit Sub
+                End If
+            Next
         Next
         With Me.AeC_GRID_B
             For i = 0 To .RowCount - 1
@@ -450,16 +446,19 @@ Public Class ColorSettingForm
         Dim DMR As Integer = 0
         Dim DMG As Integer = 0
         Dim DMB As Integer = 0
+        ' R, G or B text that does not parse as an integer, such as a cleared cell, is set to 0
+        ' before either grid's clamp below reads it.
+        Dim grid As As_CustomControl.AEC_GRID = sender
+        Dim typed As Integer
+        If e.ColumnIndex > 1 AndAlso Not Integer.TryParse(Convert.ToString(grid.Item(e.ColumnIndex, e.RowIndex).Value), typed) Then
+            grid.Item(e.ColumnIndex, e.RowIndex).Value = 0
+        End If
         If sender Is Me.AeC_GRID_B Then
             With Me.AeC_GRID_B
                 ' Beyond column 1 only columns 2 to 4 (R, G, B) are editable, so this clamps each
                 ' colour component to 0..255. Color.FromArgb below throws ArgumentException
-                ' outside that range. Text that does not parse as an integer is set to 0.
+                ' outside that range. The cell text must parse as an integer.
                 If e.ColumnIndex > 1 Then
-                    Dim DMV As Integer
-                    If Not Integer.TryParse(Convert.ToString(.Item(e.ColumnIndex, e.RowIndex).Value), DMV) Then
-                        .Item(e.ColumnIndex, e.RowIndex).Value = 0
-                    End If
                     If Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) > 255 Then
                         .Item(e.ColumnIndex, e.RowIndex).Value = 255
                     ElseIf Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) < 0 Then
@@ -489,10 +488,6 @@ Public Class ColorSettingForm
         ElseIf sender Is Me.AeC_GRID_NU Then
             With Me.AeC_GRID_NU
                 If e.ColumnIndex > 1 Then
-                    Dim DMV As Integer
-                    If Not Integer.TryParse(Convert.ToString(.Item(e.ColumnIndex, e.RowIndex).Value), DMV) Then
-                        .Item(e.ColumnIndex, e.RowIndex).Value = 0
-                    End If
                     If Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) > 255 Then
                         .Item(e.ColumnIndex, e.RowIndex).Value = 255
                     ElseIf Integer.Parse(.Item(e.ColumnIndex, e.RowIndex).Value) < 0 Then
