@@ -447,14 +447,14 @@ Partial Public Class MainForm
     '----------------------------------------------------------------
     ' 概要: フォルダ＋ファイル名の最初の「.」より前
     '----------------------------------------------------------------
-    Private Function SplitBasePath(ByVal fullName As String) As String()
-        Return New String() {System.IO.Path.Combine(System.IO.Path.GetDirectoryName(fullName), System.IO.Path.GetFileName(fullName).Split("."c)(0))}
+    Private Function BasePath(ByVal fullName As String) As String
+        Return System.IO.Path.Combine(System.IO.Path.GetDirectoryName(fullName), System.IO.Path.GetFileName(fullName).Split("."c)(0))
     End Function
     '----------------------------------------------------------------
     ' 概要: ＩＦＣデータ出力メニュー
     '----------------------------------------------------------------
     Private Sub IFCdataMenuItem_Click(sender As Object, e As EventArgs) Handles IFCdataMenuItem.Click
-        Dim tmpFile As String()
+        Dim tmpFile As String
         Dim Parts As New AsPltParts
         If ModelViewFlag = 0 And _
            MessageViewFlag = 0 And _
@@ -497,9 +497,9 @@ Partial Public Class MainForm
                 ' The base path is the folder plus the file name up to its first ".". For
                 ' example, C:\data\wall.talbevel gives C:\data\wall, so the outputs are wall.ifc and
                 ' wall_volume.csv. The volume CSV built further down uses the same base.
-                tmpFile = SplitBasePath(fileName)
-                ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile(0) & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
-                result = New MessageBoxYNC("保存確認", "IFCデータを「" & tmpFile(0) & ".ifc」に出力します。" &
+                tmpFile = BasePath(fileName)
+                ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
+                result = New MessageBoxYNC("保存確認", "IFCデータを「" & tmpFile & ".ifc」に出力します。" &
                                            vbNewLine & "保存先を変更せずに出力しますか。", MessageBoxImageYNC.Question, MessageBoxDefaultYNC.YES)
             End If
 
@@ -509,8 +509,8 @@ Partial Public Class MainForm
                 If fileName = "" Then
                     writeVolume(Parts, Application.StartupPath & "\無題_volume.csv")
                 Else
-                    tmpFile = SplitBasePath(fileName)
-                    writeVolume(Parts, tmpFile(0) & "_volume.csv")
+                    tmpFile = BasePath(fileName)
+                    writeVolume(Parts, tmpFile & "_volume.csv")
                 End If
             ElseIf result.result = ufcYNC.NO Then
                 If fileName = "" Then
@@ -531,10 +531,10 @@ Partial Public Class MainForm
                 ' The chosen file name is split at its first "." as well, and that base is passed
                 ' to the converter in place of the one set above.
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    tmpFile = SplitBasePath(SaveFileDialog1.FileName)
-                    ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile(0) & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
+                    tmpFile = BasePath(SaveFileDialog1.FileName)
+                    ifcConv_fi.Arguments = """重力式"" " & """" & tmpFile & """" & " " & """" & TaiPosx.ToString & """ """ & TaiPosY.ToString & """"
 
-                    writeVolume(Parts, tmpFile(0) & "_volume.csv")
+                    writeVolume(Parts, tmpFile & "_volume.csv")
 
                 Else
                     result.Dispose()
