@@ -1176,6 +1176,22 @@ EXIT_CmbFocus:
     End Sub
 
     ''' <summary>
+    ''' The text a lock rule is matched against in a cell that is not an image cell. In Visual Basic
+    ''' comparison an unchecked box (False) or an empty value equals Nothing. Such a cell yields
+    ''' empty text, so it only matches a rule registered with "".
+    ''' </summary>
+    Private Function RuleText(ByVal iCol As Integer, ByVal vRow As Integer) As String
+        If Me(iCol, vRow).Value = Nothing Then
+            Return ""
+        ElseIf TypeOf (Me(iCol, vRow).Value) Is Boolean Then
+            Return Me(iCol, vRow).Value.ToString
+        ElseIf Me(iCol, vRow).Value <> "" Then
+            Return Me(iCol, vRow).Value.ToString
+        Else
+            Return ""
+        End If
+    End Function
+    ''' <summary>
     ''' Recomputes the locks for one row from the rules in GyoEdit and applies lock or normal
     ''' styling to every column. It then applies the per-row check cap and the Cell_ReadOnly flags.
     ''' </summary>
@@ -1195,20 +1211,7 @@ EXIT_CmbFocus:
 
             For iCol = 0 To ColumnCount - 1
                 If TypeOf (Columns(iCol)) IsNot DataGridViewImageColumn Then
-                    ' In Visual Basic comparison an unchecked box (False) or an empty value equals
-                    ' Nothing. Such a cell yields empty text, so it only matches a rule registered
-                    ' with "".
-                    If Me(iCol, vRow).Value = Nothing Then
-                        moji = ""
-                    Else
-                        If TypeOf (Me(iCol, vRow).Value) Is Boolean Then
-                            moji = Me(iCol, vRow).Value.ToString
-                        ElseIf Me(iCol, vRow).Value <> "" Then
-                            moji = Me(iCol, vRow).Value.ToString
-                        Else
-                            moji = ""
-                        End If
-                    End If
+                    moji = RuleText(iCol, vRow)
                     For iRow = 0 To GyoEdit(iCol).Np - 1
                         If moji = GyoEdit(iCol).G_Flg(iRow).Moji Then
                             For nc = 0 To ColumnCount - 1
@@ -1356,18 +1359,7 @@ EXIT_CmbFocus:
         ' The lock rules are evaluated again here. A column locked by a rule is then neither
         ' unlocked below the cap nor treated as cap-locked.
         For iCol = 0 To ColumnCount - 1
-            If Me(iCol, vRow).Value = Nothing Then
-                strMoji = ""
-            Else
-                If TypeOf (Me(iCol, vRow).Value) Is Boolean Then
-                    strMoji = Me(iCol, vRow).Value.ToString
-                ElseIf Me(iCol, vRow).Value <> "" Then
-                    strMoji = Me(iCol, vRow).Value.ToString
-                Else
-                    strMoji = ""
-                End If
-
-            End If
+            strMoji = RuleText(iCol, vRow)
             For iRow = 0 To GyoEdit(iCol).Np - 1
                 If strMoji = GyoEdit(iCol).G_Flg(iRow).Moji Then
                     For nc = 0 To ColumnCount - 1
@@ -1481,14 +1473,8 @@ EXIT_CmbFocus:
         For iCol = 0 To ColumnCount - 1
             If TypeOf (Columns(iCol)) Is DataGridViewImageColumn Then
                 strMoji = ImgValue(vRow, iCol).ToString
-            ElseIf Me(iCol, vRow).Value = Nothing Then
-                strMoji = ""
-            ElseIf TypeOf (Me(iCol, vRow).Value) Is Boolean Then
-                strMoji = Me(iCol, vRow).Value.ToString
-            ElseIf Me(iCol, vRow).Value <> "" Then
-                strMoji = Me(iCol, vRow).Value.ToString
             Else
-                strMoji = ""
+                strMoji = RuleText(iCol, vRow)
             End If
             For iRow = 0 To GyoEdit(iCol).Np - 1
                 If strMoji = GyoEdit(iCol).G_Flg(iRow).Moji Then
