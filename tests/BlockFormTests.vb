@@ -158,6 +158,17 @@ Public Class BlockFormTests
         Assert.Equal("D", r.bi(1).Name)
     End Sub
 
+    ' The 延長一括変更 dialog answered with 全選択, the length and OK.
+    Private Shared Function AllLengths(length As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Dim l As LengthChgForm = f
+                   l.Button4.PerformClick()
+                   l.As_TextBox1.Text = length
+                   l.Button1.PerformClick()
+                   Return True
+               End Function
+    End Function
+
     ' ブロック > 延長一括変更: 全選択 ticks every block but caissons (and L-blocks with two
     ' buttresses), and OK gives the ticked ones the length.
     <Fact>
@@ -170,13 +181,7 @@ Public Class BlockFormTests
         Dim m As MainForm = MainWindow()
         m.errorMB.Close()
 
-        Menu("LengthChgMenuItem_Click", Function(f)
-                                            Dim l As LengthChgForm = f
-                                            l.Button4.PerformClick()
-                                            l.As_TextBox1.Text = "7.5"
-                                            l.Button1.PerformClick()
-                                            Return True
-                                        End Function)
+        Menu("LengthChgMenuItem_Click", AllLengths("7.5"))
 
         Assert.Equal(8.0, CType(m.TALBEVELData.bi(0), Caisson).CK.L)
         Assert.Equal(7.5, CType(m.TALBEVELData.bi(1), LBlock).LBK.L)
@@ -203,13 +208,7 @@ Public Class BlockFormTests
                                            d.ButtonOK.PerformClick()
                                            Return True
                                        End Function)
-        Menu("LengthChgMenuItem_Click", Function(f)
-                                            Dim l As LengthChgForm = f
-                                            l.Button4.PerformClick()
-                                            l.As_TextBox1.Text = "6"
-                                            l.Button1.PerformClick()
-                                            Return True
-                                        End Function)
+        Menu("LengthChgMenuItem_Click", AllLengths("6"))
         Assert.Equal(6.0, CType(m.TALBEVELData.bi.Single(), ArbBlock).ABK.L)
     End Sub
 
