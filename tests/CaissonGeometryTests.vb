@@ -110,4 +110,23 @@ Public Class CaissonGeometryTests
         Assert.Equal(Box, p.LayerVolume.Sum(), 6)
     End Sub
 
+    ' A caisson model with no fill layers, as CaissonM starts (the 遊水部 of a slit caisson has none),
+    ' builds the same body, widening and haunches, and no fill part.
+    <Fact>
+    Public Sub CaissonModelWithoutFillLayersBuildsItsBody()
+        Dim full As AsPltParts = ShowModel({NewCaisson(2, 1, 1, 1, 0.25)})
+        Dim c As CaissonM = MainWindow().ModelData.Item(0)
+        c.Naka.Clear()
+        Dim p As New AsPltParts
+        c.Make3DModel(p, 0)
+        p.RemoveEmptyLayer()
+        p.MakeFace()
+        p.CalVolume()
+        Dim body = full.Layer.Select(Function(l) l.Name.Trim()).Except({"上層", "中層", "下層"}).ToArray()
+        Assert.Equal(body, p.Layer.Select(Function(l) l.Name.Trim()).ToArray())
+        For Each n As String In body
+            Assert.Equal(Vol(full, n), Vol(p, n), 6)
+        Next
+    End Sub
+
 End Class

@@ -153,8 +153,9 @@ Partial Public Class CaissonM
                 SaveLayNo.Add(SaveLayOffset + i)
             Next
 
-            ' One extra slot per Naka entry, so SaveLayNo(23 + i) is the number for Naka(i).
-            For i = 1 To Naka.Count
+            ' One extra slot per Naka entry, so SaveLayNo(23 + i) is the number for Naka(i). Slot 23
+            ' is there even with no Naka, as the fill calls read it.
+            For i = 1 To Math.Max(Naka.Count, 1)
                 SaveLayNo.Add(SaveLayOffset + 10 + 13 + i)
             Next
 
@@ -279,8 +280,8 @@ Partial Public Class CaissonM
                 SaveLayNo.Add(SaveLayOffset + 1)
             Next
 
-            ' Here the Naka slots from index 23 on start at SaveLayOffset + 2.
-            For i = 1 To Naka.Count
+            ' Here the Naka slots from index 23 on start at SaveLayOffset + 2; slot 23 is always there.
+            For i = 1 To Math.Max(Naka.Count, 1)
                 SaveLayNo.Add(SaveLayOffset + 1 + i)
             Next
 
@@ -3024,13 +3025,13 @@ Partial Public Class CaissonM
     Private Sub Make_Nakadume_Part(ByVal pntG As List(Of OpenTK.Vector3d), ByVal wB As List(Of Double), ByVal wL As List(Of Double), ByVal wS As Double, ByVal wZ As Double, ByVal wBp As Double, ByVal wH As Double, ByVal wHmKSw As Integer,
                                          ByVal wT As List(Of List(Of Kakufuku)), wNaka As List(Of Double),
                                           ByVal Plt As AsPltParts, ByVal LayNo As Integer)
-        ' The exit test below reads as A Or (B And C), because And binds tighter than Or. It
-        ' leaves when Naka widths exist and sw is 0, or when sw is 1 with wHmKSw 0. With no
-        ' widths it never exits here.
+        ' The exit test below reads as A Or B Or (C And D), because And binds tighter than Or. It
+        ' leaves when there are no Naka widths (no fill layer to put the part on), when sw is 0,
+        ' or when sw is 1 with wHmKSw 0.
         Dim p As Integer
 
         '隔壁有りの場合は、ここで抜ける　　　　　　　　中柱に隔壁を設けた場合、作成を行なわない
-        If wNaka.Count > 0 And (wT(0)(2).sw = 0 Or wT(0)(2).sw = 1 And wHmKSw = 0) Then Exit Sub
+        If wNaka.Count = 0 Or (wT(0)(2).sw = 0 Or wT(0)(2).sw = 1 And wHmKSw = 0) Then Exit Sub
 
         ' The corner points are doubled so the list has the same eight-slot layout as the
         ' chamfered version. Distinct then drops the copies, leaving four points.
@@ -3115,7 +3116,7 @@ Partial Public Class CaissonM
         Dim p As Integer
 
         '中柱に隔壁を設けた場合、作成を行なわない
-        If wNaka.Count > 0 And (wT(0)(2).sw = 0 Or wT(0)(2).sw = 1 And wHmKSw = 0) Then Exit Sub
+        If wNaka.Count = 0 Or (wT(0)(2).sw = 0 Or wT(0)(2).sw = 1 And wHmKSw = 0) Then Exit Sub
 
         ' Eight points, two per corner, each wS along one edge from that corner. Together they
         ' form an octagon that stays clear of the vertical haunches.
